@@ -1,0 +1,29 @@
+using System;
+using System.IO;
+using System.Diagnostics;
+
+namespace garnonex_updater_csharp05
+{
+  class Debug
+  {
+    public void WriteDebug(string debugText)
+    {
+      Console.WriteLine(debugText);
+
+      string debugLog = Process.GetCurrentProcess().MainModule.FileName;
+      debugLog = debugLog.Substring(0, debugLog.LastIndexOf("\\")) + "\\update_debug.log";
+      if (File.Exists(debugLog))
+      {
+        StreamWriter debugObj = File.AppendText(debugLog);
+        debugObj.WriteLine(DateTime.Now.ToString() + ": " + debugText);
+        debugObj.Close();
+      }
+      else
+      {
+        FileStream debugCreateObj = File.Create(debugLog);
+        debugCreateObj.Close();
+        this.WriteDebug(debugText);
+      }
+    }
+  }
+}
