@@ -42,6 +42,13 @@ Public Class Form1
         queried_multipleresult = 3
         queried_notfound = 4
     End Enum
+    ''' <summary>
+    ''' result of g_address: readrowDB gives 0 for a row found and 1 for none.
+    ''' </summary>
+    Public Enum resultcode
+        ok = 0
+        [error] = 1
+    End Enum
     Private Enum walkmode As Integer
         delete = 0
         geocode = 1

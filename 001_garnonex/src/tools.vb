@@ -346,6 +346,8 @@ Module tools
             Dim i As Integer = 0
             Dim m As Integer = 0
             Dim charArray(line.Length) As Char
+            ' The end of the line closes the last field as a separator would.
+            If line.Length > 0 Then line = line & fieldSeperator
             charArray = line.ToCharArray
 
             While i < charArray.Length
@@ -361,7 +363,7 @@ Module tools
                 tLine = tLine & CStr(charArray(i))
                 If tLine.Length > 0 And QuoteCount And Quote2Count And CStr(charArray(i)) = fieldSeperator Then
                     'wenn Zeichen vor und nach der Zelle
-                    resultarray(m) = tLine.Substring(0, tLine.IndexOf(fieldSeperator))
+                    resultarray(m) = tLine.Substring(0, tLine.Length - 1)
                     tLine = ""
                     m = m + 1
                     QuoteCount = False
