@@ -181,6 +181,12 @@ L0:
         End If
 
     End Sub
+    ''' <summary>
+    ''' Mono's DataGridView raises no CellContextMenuStripNeeded, so a right click asks for it.
+    ''' </summary>
+    Private Sub grid_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid.CellMouseDown
+        If e.Button = MouseButtons.Right Then grid_CellContextMenuStripNeeded(sender, New DataGridViewCellContextMenuStripNeededEventArgs(e.ColumnIndex, e.RowIndex))
+    End Sub
     Private Sub grid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grid.CellEndEdit
         Try
             Dim row As Integer = e.RowIndex
@@ -799,7 +805,7 @@ L0:
         loadedDB("")
         ' Clears the remembered database so the next start opens none.
         fileoperations.writelastdb("")
-        grid.DataSource = ""
+        grid.DataSource = Nothing
         grid.DataBindings.Clear()
 
     End Sub
