@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -9,7 +11,75 @@ Module TestSetup
         Return Global.garnonex.My.MyProject.Forms.Form1
     End Function
 
+    Function ProgramForms() As Global.garnonex.My.MyProject.MyForms
+        Return Global.garnonex.My.MyProject.Forms
+    End Function
+
+    ''' <summary>
+    ''' A file in the program folder, named as the program names it.
+    ''' </summary>
     Function ProgramFile(ByVal name As String) As String
-        Return Path.Combine(Application.StartupPath, name)
+        Return Application.StartupPath & "\" & name
+    End Function
+
+    ''' <summary>
+    ''' Runs a form's event handler as the click or event the program wires to it would.
+    ''' </summary>
+    Sub Handle(ByVal form As Form, ByVal handler As String, Optional ByVal e As EventArgs = Nothing)
+        form.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {form, If(e, EventArgs.Empty)})
+    End Sub
+
+    ''' <summary>
+    ''' A new, empty project opened as newDBDialog opens one.
+    ''' </summary>
+    Function NewProject(ByVal name As String) As String
+        Dim file As String = ProgramFile(name & ".yfg")
+        IO.File.Delete(file)
+        localDB.trycreatedb(file)
+        MainForm.loadedDB(file)
+        Return file
+    End Function
+
+    Function Store(ByVal firma As String, Optional ByVal strasse As String = "Hauptstr.") As Integer
+        Return localDB.store_daten(0, firma, "", "10115", "Berlin", strasse, "5", "D", 0, "")
+    End Function
+
+    ''' <summary>
+    ''' The names in the grid after the last read, in its order.
+    ''' </summary>
+    Function GridNames() As String()
+        Return (From row As DataGridViewRow In MainForm.grid.Rows Where Not row.IsNewRow Select CStr(row.Cells(1).Value)).ToArray()
     End Function
 End Module
+
+''' <summary>
+''' Answers the message boxes and dialogs that open, in turn, as a user would; once the answers run
+''' out, each further one is cancelled, so no test hangs. What each showed is kept in Shown.
+''' </summary>
+Class Answers
+    Implements IDisposable
+
+    Public ReadOnly Shown As New List(Of String)
+    Private ReadOnly pending As Queue(Of DialogResult)
+    Private ReadOnly answered As New HashSet(Of Form)
+    Private WithEvents ticker As New Timer() With {.Interval = 50}
+
+    Sub New(ByVal ParamArray answers As DialogResult())
+        pending = New Queue(Of DialogResult)(answers)
+        ticker.Start()
+    End Sub
+
+    Private Sub ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles ticker.Tick
+        For Each dialog As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If dialog.Modal AndAlso dialog.Visible AndAlso answered.Add(dialog) Then
+                Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Shown.Add(If(text Is Nothing, dialog.Name, CStr(text.GetValue(dialog))))
+                dialog.DialogResult = If(pending.Count > 0, pending.Dequeue(), DialogResult.Cancel)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ticker.Dispose()
+    End Sub
+End Class

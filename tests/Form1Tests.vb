@@ -1,0 +1,192 @@
+Public Class Form1Tests
+    <Fact>
+    Public Sub StartReadsSettingsAsksForKeysAndReopensTheLastProject()
+        Dim file As String = NewProject("Start")
+        IO.File.WriteAllText(ProgramFile("language.cfg"), "language=ENG")
+        IO.File.WriteAllText(ProgramFile("grid.cfg"), "gridcols=41,151,152,71,101,153,42,51,61,154")
+        IO.File.Delete(ProgramFile("key.cfg"))
+
+        ProgramForms.Form1 = Nothing
+        Using answers As New Answers(DialogResult.OK, DialogResult.Cancel)
+            Handle(MainForm, "Form1_Load")
+            Handle(MainForm, "Timer1_Tick")
+            Assert.Equal({MainForm.tr.GetTrans(52), "keyDialog"}, answers.Shown)
+        End Using
+        Assert.Equal("ENG", MainForm.language)
+        Assert.Equal("reload table", MainForm.btn_ReloadTable.Text)
+        Assert.Equal(151, MainForm.gridcols(1))
+        Assert.Equal(file, MainForm.loadedDBs)
+        Assert.True(MainForm.btn_DeleteDisplayed.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub CloseProjectForgetsIt()
+        NewProject("Schliessen")
+        Handle(MainForm, "ProjektSchließenToolStripMenuItem_Click")
+        Assert.Equal(Form1.programName, MainForm.Text)
+        Assert.False(MainForm.btn_GeocodeDisplayed.Enabled)
+        Assert.Equal("db=", IO.File.ReadAllText(ProgramFile("db.cfg")).Trim())
+    End Sub
+
+    <Fact>
+    Public Sub FilterEntriesSelectByGeocodingAndTransmission()
+        NewProject("Filter")
+        localDB.store_geodata(Store("Exakt"), "52,5", "13,4", "1", "2", 1, Form1.isgeocoded.queried_exact)
+        localDB.store_geodata(Store("Nah"), "52,5", "13,4", "1", "2", 1, Form1.isgeocoded.queried_unexact)
+        localDB.store_geodata_multiple(Store("Mehrere"), "4~a~b~")
+        localDB.store_geodata(Store("Fehler"), "0", "0", "0", "0", 0, Form1.isgeocoded.queried_notfound)
+        Store("Offen")
+        Dim online As Integer = Store("Online")
+        localDB.store_geodata(online, "52,5", "13,4", "1", "2", 1, Form1.isgeocoded.queried_exact)
+        localDB.store_import(online)
+        Handle(MainForm, "DeutschToolStripMenuItem_Click")
+
+        Dim expected As String()() = {
+            Nothing,
+            New String() {"Exakt", "Fehler", "Mehrere", "Nah", "Offen", "Online"},
+            New String() {"Exakt", "Nah"},
+            New String() {"Mehrere"},
+            New String() {"Fehler", "Offen"},
+            New String() {"Fehler"},
+            New String() {"Online"},
+            New String() {"Exakt", "Fehler", "Mehrere", "Nah", "Offen"},
+            New String() {"Exakt", "Fehler", "Mehrere", "Nah", "Offen", "Online"}}
+        For entry As Integer = 1 To 8
+            MainForm.cmb_filter.SelectedIndex = entry
+            Assert.Equal(expected(entry), GridNames())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FreeSearchFindsTextOrEmptyFieldsAndRefusesAMissingField()
+        NewProject("Suche")
+        Store("Alpha", strasse:="")
+        Store("Beta")
+        Handle(MainForm, "DeutschToolStripMenuItem_Click")
+        MainForm.cmb_filter.SelectedIndex = 8
+
+        MainForm.cmb_feldname.SelectedIndex = 0
+        MainForm.TextBox1.Text = "et"
+        Handle(MainForm, "Button1_Click")
+        Assert.Equal({"Beta"}, GridNames())
+
+        MainForm.cmb_feldname.SelectedIndex = 4
+        MainForm.TextBox1.Text = ""
+        Handle(MainForm, "Button1_Click")
+        Assert.Equal({"Alpha"}, GridNames())
+
+        MainForm.cmb_feldname.SelectedIndex = -1
+        Using answers As New Answers(DialogResult.OK)
+            Handle(MainForm, "Button1_Click")
+            Assert.Equal({MainForm.tr.GetTrans(56)}, answers.Shown)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditedCellIsStoredAndANewRowGetsTheNextId()
+        NewProject("Bearbeiten")
+        Dim id As Integer = Store("Alpha")
+        localDB.readDB()
+
+        MainForm.grid.Rows(0).Cells(4).Value = "Potsdam"
+        Handle(MainForm, "grid_CellEndEdit", New DataGridViewCellEventArgs(4, 0))
+        Assert.Equal("Potsdam", localDB.readrowDB(id).ort)
+
+        CType(MainForm.grid.DataSource, DataTable).Rows.Add(Nothing, "Beta")
+        Handle(MainForm, "grid_CellEndEdit", New DataGridViewCellEventArgs(1, 1))
+        Assert.Equal("2", CStr(MainForm.grid.Rows(1).Cells(0).Value))
+        Assert.Equal("Beta", localDB.readrowDB(2).firma)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRecordAsksFirst()
+        NewProject("Loeschen")
+        Store("Alpha")
+        Store("Beta")
+        localDB.readDB()
+        ' A right click on the first row selects it and offers deletion.
+        Handle(MainForm, "grid_CellMouseDown", New DataGridViewCellMouseEventArgs(1, 0, 5, 5, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)))
+        Handle(MainForm, "grid_rightclickmenu_Opening", New ComponentModel.CancelEventArgs())
+        Assert.True(MainForm.DatensatzLöschenToolStripMenuItem.Enabled)
+
+        Using New Answers(DialogResult.No)
+            Handle(MainForm, "DatensatzLöschenToolStripMenuItem_Click")
+        End Using
+        Assert.Equal({"Alpha", "Beta"}, GridNames())
+
+        Using New Answers(DialogResult.Yes)
+            Handle(MainForm, "DatensatzLöschenToolStripMenuItem_Click")
+        End Using
+        Assert.Equal({"Beta"}, GridNames())
+    End Sub
+
+    <Fact>
+    Public Sub DeleteDisplayedDeletesOnlyTheShownRecords()
+        NewProject("Angezeigt")
+        Store("Alpha")
+        Store("Beta")
+        Store("Gamma")
+        Handle(MainForm, "DeutschToolStripMenuItem_Click")
+        MainForm.cmb_filter.SelectedIndex = 8
+        MainForm.cmb_feldname.SelectedIndex = 0
+        MainForm.TextBox1.Text = "mm"
+        Handle(MainForm, "Button1_Click")
+
+        Using answers As New Answers(DialogResult.Yes)
+            Handle(MainForm, "Button4_Click")
+            Assert.Equal({MainForm.tr.GetTrans(58)}, answers.Shown)
+        End Using
+        MainForm.cmb_filter.SelectedIndex = 1
+        Assert.Equal({"Alpha", "Beta"}, GridNames())
+    End Sub
+
+    <Fact>
+    Public Sub LanguageSwitchesTextsAndGridHeadersAndIsKept()
+        NewProject("Sprache")
+        Handle(MainForm, "EnglischToolStripMenuItem_Click")
+        Assert.Equal("language=ENG", IO.File.ReadAllText(ProgramFile("language.cfg")).Trim())
+        Assert.Equal("delete displayed", MainForm.btn_DeleteDisplayed.Text)
+        Assert.Equal("name", MainForm.grid.Columns(1).HeaderText)
+
+        Handle(MainForm, "DeutschToolStripMenuItem_Click")
+        Assert.Equal("language=DE", IO.File.ReadAllText(ProgramFile("language.cfg")).Trim())
+        Assert.Equal("Name", MainForm.grid.Columns(1).HeaderText)
+    End Sub
+
+    <Fact>
+    Public Sub DebuggingWritesTheDebugFileOnlyWhileOn()
+        Dim debugFile As String = ProgramFile("debug_output.yfd")
+        IO.File.Delete(debugFile)
+        Handle(MainForm, "DebuggingToolStripMenuItem1_Click")
+        fileoperations.WriteDebug("while on")
+        Handle(MainForm, "DebuggingToolStripMenuItem1_Click")
+        fileoperations.WriteDebug("while off")
+        Dim written As String = IO.File.ReadAllText(debugFile)
+        Assert.Contains("while on", written)
+        Assert.DoesNotContain("while off", written)
+
+        Using answers As New Answers(DialogResult.OK)
+            Handle(MainForm, "DebuggingLöschenToolStripMenuItem1_Click")
+            Assert.Equal({MainForm.tr.GetTrans(108)}, answers.Shown)
+        End Using
+        Assert.False(IO.File.Exists(debugFile))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnWidthIsSavedReloadShowsNewRecordsExitCloses()
+        NewProject("Breiten")
+        Store("Alpha")
+        localDB.readDB()
+        MainForm.grid.Columns(1).Width = 123
+        Assert.Equal("123", IO.File.ReadAllText(ProgramFile("grid.cfg")).Split("="c, ","c)(2))
+
+        Store("Beta")
+        Handle(MainForm, "Button5_Click")
+        Assert.Equal({"Alpha", "Beta"}, GridNames())
+
+        Dim window As Form1 = MainForm
+        window.Show()
+        Handle(window, "BeendenToolStripMenuItem_Click")
+        Assert.True(window.IsDisposed)
+    End Sub
+End Class
