@@ -30,9 +30,21 @@ Module TestSetup
     End Sub
 
     ''' <summary>
-    ''' A new, empty project opened as newDBDialog opens one.
+    ''' The test build's folder, where the programs' builds are copied too.
+    ''' </summary>
+    Function TestFolder() As String
+        Return Path.GetDirectoryName(New Uri(GetType(Answers).Assembly.CodeBase).LocalPath)
+    End Function
+
+    Function CallPrivate(ByVal target As Object, ByVal method As String) As Object
+        Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' A new, empty project opened as newDBDialog opens one, in a new main window.
     ''' </summary>
     Function NewProject(ByVal name As String) As String
+        ProgramForms.Form1 = Nothing
         Dim file As String = ProgramFile(name & ".yfg")
         IO.File.Delete(file)
         localDB.trycreatedb(file)
@@ -53,19 +65,20 @@ Module TestSetup
 End Module
 
 ''' <summary>
-''' Answers the message boxes and dialogs that open, in turn, as a user would; once the answers run
-''' out, each further one is cancelled, so no test hangs. What each showed is kept in Shown.
+''' Answers the message boxes and dialogs that open, in turn, as a user would: with a dialog
+''' result, or with the name of the dialog's handler to run (a button's click). Once the answers
+''' run out, each further one is cancelled, so no test hangs. What each showed is kept in Shown.
 ''' </summary>
 Class Answers
     Implements IDisposable
 
     Public ReadOnly Shown As New List(Of String)
-    Private ReadOnly pending As Queue(Of DialogResult)
+    Private ReadOnly pending As Queue(Of Object)
     Private ReadOnly answered As New HashSet(Of Form)
     Private WithEvents ticker As New Timer() With {.Interval = 50}
 
-    Sub New(ByVal ParamArray answers As DialogResult())
-        pending = New Queue(Of DialogResult)(answers)
+    Sub New(ByVal ParamArray answers As Object())
+        pending = New Queue(Of Object)(answers)
         ticker.Start()
     End Sub
 
@@ -74,7 +87,8 @@ Class Answers
             If dialog.Modal AndAlso dialog.Visible AndAlso answered.Add(dialog) Then
                 Dim text As FieldInfo = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Shown.Add(If(text Is Nothing, dialog.Name, CStr(text.GetValue(dialog))))
-                dialog.DialogResult = If(pending.Count > 0, pending.Dequeue(), DialogResult.Cancel)
+                Dim answer As Object = If(pending.Count > 0, pending.Dequeue(), DialogResult.Cancel)
+                If TypeOf answer Is String Then Handle(dialog, CStr(answer)) Else dialog.DialogResult = CType(answer, DialogResult)
             End If
         Next
     End Sub

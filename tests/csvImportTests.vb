@@ -27,7 +27,7 @@ Public Class csvImportTests
         Return dialog
     End Function
 
-    Private Function Import(ByVal dialog As csvImport, ByVal ParamArray answers As DialogResult()) As List(Of String)
+    Private Function Import(ByVal dialog As csvImport, ByVal ParamArray answers As Object()) As List(Of String)
         Using shown As New Answers(answers)
             Handle(dialog, "btn_importstart_Click")
             Return shown.Shown

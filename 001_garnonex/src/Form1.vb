@@ -280,6 +280,9 @@ L0:
         Application.DoEvents()
         Me.ToolStripStatusLabel2.Text = ""
         UpdateCheck()
+        ' The form closed for the updater. Loading on would call DoEvents, which under Mono drops
+        ' the quit message of the closed main form and keeps the program running.
+        If executeUpdate Then Exit Sub
         Me.setStatusbar(20)
         Me.Label3.Text = ""
         Application.DoEvents()

@@ -320,7 +320,7 @@ Module tools
             End If
         Catch ex As Exception
             WriteDebug("tools: CheckRTIKeys(Fehler):" & ex.ToString)
-            Form1.setStatusbar(CInt(Form1.tr.GetTrans(151)))
+            Form1.setTextStatus(Form1.tr.GetTrans(151))
             Return False
         End Try
 

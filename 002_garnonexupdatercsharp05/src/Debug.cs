@@ -10,8 +10,7 @@ namespace garnonex_updater_csharp05
     {
       Console.WriteLine(debugText);
 
-      string debugLog = Process.GetCurrentProcess().MainModule.FileName;
-      debugLog = debugLog.Substring(0, debugLog.LastIndexOf("\\")) + "\\update_debug.log";
+      string debugLog = Path.Combine(Path.GetDirectoryName(typeof(Debug).Assembly.Location), "update_debug.log");
       if (File.Exists(debugLog))
       {
         StreamWriter debugObj = File.AppendText(debugLog);
