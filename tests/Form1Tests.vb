@@ -1,4 +1,13 @@
 Public Class Form1Tests
+    ''' <summary>
+    ''' The free search in a field, given by its place in the field list, as a user runs it.
+    ''' </summary>
+    Private Shared Sub Search(ByVal field As Integer, ByVal text As String)
+        MainForm.cmb_feldname.SelectedIndex = field
+        MainForm.TextBox1.Text = text
+        Handle(MainForm, "Button1_Click")
+    End Sub
+
     <Fact>
     Public Sub StartReadsSettingsAsksForKeysAndReopensTheLastProject()
         Dim file As String = NewProject("Start")
@@ -65,19 +74,12 @@ Public Class Form1Tests
         Handle(MainForm, "DeutschToolStripMenuItem_Click")
         MainForm.cmb_filter.SelectedIndex = 8
 
-        MainForm.cmb_feldname.SelectedIndex = 0
-        MainForm.TextBox1.Text = "et"
-        Handle(MainForm, "Button1_Click")
+        Search(0, "et")
         Assert.Equal({"Beta"}, GridNames())
-
-        MainForm.cmb_feldname.SelectedIndex = 4
-        MainForm.TextBox1.Text = ""
-        Handle(MainForm, "Button1_Click")
+        Search(4, "")
         Assert.Equal({"Alpha"}, GridNames())
-
-        MainForm.cmb_feldname.SelectedIndex = -1
         Using answers As New Answers(DialogResult.OK)
-            Handle(MainForm, "Button1_Click")
+            Search(-1, "")
             Assert.Equal({MainForm.tr.GetTrans(56)}, answers.Shown)
         End Using
     End Sub
@@ -128,9 +130,7 @@ Public Class Form1Tests
         Store("Gamma")
         Handle(MainForm, "DeutschToolStripMenuItem_Click")
         MainForm.cmb_filter.SelectedIndex = 8
-        MainForm.cmb_feldname.SelectedIndex = 0
-        MainForm.TextBox1.Text = "mm"
-        Handle(MainForm, "Button1_Click")
+        Search(0, "mm")
 
         Using answers As New Answers(DialogResult.Yes)
             Handle(MainForm, "Button4_Click")
