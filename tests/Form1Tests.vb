@@ -8,6 +8,20 @@ Public Class Form1Tests
         Handle(MainForm, "Button1_Click")
     End Sub
 
+    ''' <summary>
+    ''' Focus and keys given as a user gives them, with xdotool on this display, while the
+    ''' program's message loop runs (DoEvents leaves out the grid's handling of Enter and Tab).
+    ''' </summary>
+    Private Shared Sub Xdotool(ByVal command As String)
+        Dim run As Process = Process.Start("xdotool", command)
+        Dim messageloop As New ApplicationContext()
+        Dim ticker As New Timer() With {.Interval = 300}
+        AddHandler ticker.Tick, Sub() If run.HasExited Then messageloop.ExitThread()
+        ticker.Start()
+        Application.Run(messageloop)
+        ticker.Dispose()
+    End Sub
+
     <Fact>
     Public Sub StartReadsSettingsAsksForKeysAndReopensTheLastProject()
         Dim file As String = NewProject("Start")
@@ -88,16 +102,27 @@ Public Class Form1Tests
     Public Sub EditedCellIsStoredAndANewRowGetsTheNextId()
         NewProject("Bearbeiten")
         Dim id As Integer = Store("Alpha")
+        Store("Beta")
         localDB.readDB()
 
         MainForm.grid.Rows(0).Cells(4).Value = "Potsdam"
         Handle(MainForm, "grid_CellEndEdit", New DataGridViewCellEventArgs(4, 0))
         Assert.Equal("Potsdam", localDB.readrowDB(id).ort)
 
-        CType(MainForm.grid.DataSource, DataTable).Rows.Add(Nothing, "Beta")
-        Handle(MainForm, "grid_CellEndEdit", New DataGridViewCellEventArgs(1, 1))
-        Assert.Equal("2", CStr(MainForm.grid.Rows(1).Cells(0).Value))
-        Assert.Equal("Beta", localDB.readrowDB(2).firma)
+        ' The window shown with its table as after the start (whose loading is left out), then a
+        ' name typed into the new row's Name cell, as after a click on it, and Enter.
+        MainForm.Show()
+        MainForm.Timer1.Enabled = False
+        MainForm.frm_grpbox1.Visible = True
+        Xdotool("windowfocus --sync " & MainForm.Handle.ToString)
+        MainForm.grid.Focus()
+        MainForm.grid.CurrentCell = MainForm.grid.Rows(MainForm.grid.NewRowIndex).Cells(1)
+        Xdotool("type Gamma")
+        Xdotool("key Return")
+        Assert.Equal("3", CStr(MainForm.grid.Rows(2).Cells(0).Value))
+        Assert.Equal("Gamma", localDB.readrowDB(3).firma)
+        localDB.readDB()
+        Assert.Equal({"Alpha", "Beta", "Gamma"}, GridNames())
     End Sub
 
     <Fact>

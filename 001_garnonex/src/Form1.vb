@@ -189,6 +189,15 @@ L0:
     End Sub
     Private Sub grid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grid.CellEndEdit
         Try
+            ' Mono's DataGridView holds a row typed into its new row uncommitted, reads its cells
+            ' as empty and ends the program after this handler. Committing the row first avoids
+            ' both; the grid row that the commit adds is made Mono's new row.
+            If e.RowIndex = grid.NewRowIndex Then
+                grid.BindingContext(grid.DataSource).EndCurrentEdit()
+                Dim monofield As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                GetType(DataGridView).GetField("editing_row", monofield).SetValue(grid, grid.Rows(grid.NewRowIndex))
+                GetType(DataGridView).GetField("new_row_editing", monofield).SetValue(grid, False)
+            End If
             Dim row As Integer = e.RowIndex
             Dim editcol As Integer = e.ColumnIndex
             Dim rowid As String = Me.grid.Rows(row).Cells(0).FormattedValue.ToString
