@@ -208,6 +208,8 @@ Public Class Form1Tests
         Store("Beta")
         Handle(MainForm, "Button5_Click")
         Assert.Equal({"Alpha", "Beta"}, GridNames())
+        Assert.Equal(123, MainForm.grid.Columns(1).Width)
+        Assert.Equal("123", IO.File.ReadAllText(ProgramFile("grid.cfg")).Split("="c, ","c)(2))
 
         Dim window As Form1 = MainForm
         window.Show()

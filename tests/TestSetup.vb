@@ -45,6 +45,10 @@ Module TestSetup
     ''' </summary>
     Function NewProject(ByVal name As String) As String
         ProgramForms.Form1 = Nothing
+        ' Column widths as the start sets them when grid.cfg holds none.
+        For col As Integer = 0 To Form1.highfieldingrid
+            MainForm.gridcols(col) = 10
+        Next
         Dim file As String = ProgramFile(name & ".yfg")
         IO.File.Delete(file)
         localDB.trycreatedb(file)

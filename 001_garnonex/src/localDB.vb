@@ -386,6 +386,7 @@ Module localDB
             mycmd = Nothing
 
             Form1.grid.DataSource = mytable
+            Form1.storegridwidth = False
             'Headerbreite setzen
             Form1.grid.Columns("ID").Width = 40
             Form1.grid.Columns(Form1.tr.GetTrans(43)).Width = 150
@@ -404,10 +405,9 @@ Module localDB
             Form1.grid.Columns("LatM").Width = 80
             Form1.grid.Columns("LonM").Width = 80
             Form1.grid.DataBindings.Clear()
-            Form1.storegridwidth = False
             ' The stored widths in Form1.gridcols override the fixed widths above for indexes 0 to
-            ' highfieldingrid. storegridwidth is False only while these widths are applied and
-            ' repainttable runs.
+            ' highfieldingrid. storegridwidth is False only while the fixed and stored widths are
+            ' applied and repainttable runs.
             For myheader = 0 To Form1.highfieldingrid
                 Form1.grid.Columns(myheader).Width = Form1.gridcols(myheader)
             Next
