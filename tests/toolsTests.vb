@@ -6,6 +6,6 @@ Public Class toolsTests
 
     <Fact>
     Public Sub SplitsWithTextDelimiterKeepingSeparatorsInsideQuotes()
-        Assert.Equal({"""a,b""", """c""", "", """d"""}, tools.MySplit("""a,b"",""c"",,""d""", """", ","))
+        Assert.Equal({"""a,b""", "c", "", """d""", "e"}, tools.MySplit("""a,b"",c,,""d"",e", """", ","))
     End Sub
 End Class

@@ -370,7 +370,7 @@ Module tools
                     Quote2Count = False
 
                 ElseIf tLine.Length > 0 And QuoteCount = False And Quote2Count = False And CStr(charArray(i)) = fieldSeperator Then
-                    resultarray(m) = ""
+                    resultarray(m) = tLine.Substring(0, tLine.Length - 1)
                     tLine = ""
                     m = m + 1
 
