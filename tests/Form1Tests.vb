@@ -200,8 +200,12 @@ Public Class Form1Tests
     <Fact>
     Public Sub ColumnWidthIsSavedReloadShowsNewRecordsExitCloses()
         NewProject("Breiten")
+        ' The grid.cfg shipped beside the program, read as at a first start.
+        IO.File.Copy(Path.Combine(TestFolder(), "grid.cfg"), ProgramFile("grid.cfg"), True)
+        fileoperations.readsettings()
         Store("Alpha")
         localDB.readDB()
+        Assert.Equal(150, MainForm.grid.Columns(1).Width)
         MainForm.grid.Columns(1).Width = 123
         Assert.Equal("123", IO.File.ReadAllText(ProgramFile("grid.cfg")).Split("="c, ","c)(2))
 
