@@ -22,6 +22,15 @@ Public Class Form1Tests
         ticker.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' A click on a cell of the grid, as a user clicks it.
+    ''' </summary>
+    Private Shared Sub ClickCell(ByVal column As Integer, ByVal row As Integer)
+        Dim cell As Drawing.Rectangle = MainForm.grid.GetCellDisplayRectangle(column, row, False)
+        Dim point As Drawing.Point = MainForm.grid.PointToScreen(New Drawing.Point(cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2))
+        Xdotool("mousemove --sync " & point.X & " " & point.Y & " click 1")
+    End Sub
+
     <Fact>
     Public Sub StartReadsSettingsAsksForKeysAndReopensTheLastProject()
         Dim file As String = NewProject("Start")
@@ -99,30 +108,40 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub EditedCellIsStoredAndANewRowGetsTheNextId()
+    Public Sub NamesTypedIntoTheGridGetTheNextIdAndEscapeKeepsTheOldValue()
         NewProject("Bearbeiten")
-        Dim id As Integer = Store("Alpha")
-        Store("Beta")
         localDB.readDB()
-
-        MainForm.grid.Rows(0).Cells(4).Value = "Potsdam"
-        Handle(MainForm, "grid_CellEndEdit", New DataGridViewCellEventArgs(4, 0))
-        Assert.Equal("Potsdam", localDB.readrowDB(id).ort)
-
-        ' The window shown with its table as after the start (whose loading is left out), then a
-        ' name typed into the new row's Name cell, as after a click on it, and Enter.
+        ' The window shown with its table as after the start (whose loading is left out).
         MainForm.Show()
         MainForm.Timer1.Enabled = False
         MainForm.frm_grpbox1.Visible = True
         Xdotool("windowfocus --sync " & MainForm.Handle.ToString)
-        MainForm.grid.Focus()
-        MainForm.grid.CurrentCell = MainForm.grid.Rows(MainForm.grid.NewRowIndex).Cells(1)
-        Xdotool("type Gamma")
+
+        ' The first record of an empty project, typed into the row to type into and left by Enter.
+        ClickCell(1, 0)
+        Xdotool("type Alpha")
         Xdotool("key Return")
-        Assert.Equal("3", CStr(MainForm.grid.Rows(2).Cells(0).Value))
-        Assert.Equal("Gamma", localDB.readrowDB(3).firma)
+        ' The next one after the last record was current, left by a click on another row.
+        ClickCell(1, 0)
+        ClickCell(1, 1)
+        Xdotool("type Beta")
+        ClickCell(1, 0)
+        Assert.Equal({"1", "2"}, From row In RecordRows() Select CStr(row.Cells(0).Value))
+        Assert.Equal("Beta", localDB.readrowDB(2).firma)
+
+        ' An edit cancelled by Escape; the next cell clicked and typed into is stored.
+        ClickCell(4, 0)
+        Xdotool("type Xanten")
+        Xdotool("key Escape")
+        ClickCell(4, 1)
+        Xdotool("type Potsdam")
+        Xdotool("key Return")
+        Assert.Equal("", localDB.readrowDB(1).ort)
+        Assert.Equal("Potsdam", localDB.readrowDB(2).ort)
+
         localDB.readDB()
-        Assert.Equal({"Alpha", "Beta", "Gamma"}, GridNames())
+        Assert.Equal({"Alpha", "Beta"}, GridNames())
+        Assert.Equal(3, MainForm.grid.RowCount)
     End Sub
 
     <Fact>

@@ -30,7 +30,7 @@ Public Class PortalTests
             Assert.Equal(Tr(167) & vbNewLine & vbNewLine & Tr(65) & ": 1" & vbNewLine & Tr(66) & ": 1" & vbNewLine &
                          Tr(168) & ": 1" & vbNewLine & Tr(67) & ": 1", answers.Shown.Single())
         End Using
-        Dim status = From row As DataGridViewRow In MainForm.grid.Rows Where Not row.IsNewRow Select CStr(row.Cells(14).Value)
+        Dim status = From row In RecordRows() Select CStr(row.Cells(14).Value)
         Assert.Equal({Tr(65), Tr(67), Tr(49), Tr(66)}, status.ToArray())
     End Sub
 

@@ -64,7 +64,14 @@ Module TestSetup
     ''' The names in the grid after the last read, in its order.
     ''' </summary>
     Function GridNames() As String()
-        Return (From row As DataGridViewRow In MainForm.grid.Rows Where Not row.IsNewRow Select CStr(row.Cells(1).Value)).ToArray()
+        Return (From row In RecordRows() Select CStr(row.Cells(1).Value)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The grid rows that hold a record; the program skips a row with an empty id.
+    ''' </summary>
+    Function RecordRows() As IEnumerable(Of DataGridViewRow)
+        Return From row As DataGridViewRow In MainForm.grid.Rows Where CStr(row.Cells(0).FormattedValue) <> ""
     End Function
 End Module
 

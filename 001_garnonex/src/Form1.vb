@@ -183,21 +183,15 @@ L0:
     End Sub
     ''' <summary>
     ''' Mono's DataGridView raises no CellContextMenuStripNeeded, so a right click asks for it.
+    ''' After an edit cancelled by Escape it leaves no control focused, and a click no longer
+    ''' focuses the grid, so the click gives it the focus back.
     ''' </summary>
     Private Sub grid_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grid.CellMouseDown
+        If Not grid.ContainsFocus Then grid.Focus()
         If e.Button = MouseButtons.Right Then grid_CellContextMenuStripNeeded(sender, New DataGridViewCellContextMenuStripNeededEventArgs(e.ColumnIndex, e.RowIndex))
     End Sub
     Private Sub grid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grid.CellEndEdit
         Try
-            ' Mono's DataGridView holds a row typed into its new row uncommitted, reads its cells
-            ' as empty and ends the program after this handler. Committing the row first avoids
-            ' both; the grid row that the commit adds is made Mono's new row.
-            If e.RowIndex = grid.NewRowIndex Then
-                grid.BindingContext(grid.DataSource).EndCurrentEdit()
-                Dim monofield As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-                GetType(DataGridView).GetField("editing_row", monofield).SetValue(grid, grid.Rows(grid.NewRowIndex))
-                GetType(DataGridView).GetField("new_row_editing", monofield).SetValue(grid, False)
-            End If
             Dim row As Integer = e.RowIndex
             Dim editcol As Integer = e.ColumnIndex
             Dim rowid As String = Me.grid.Rows(row).Cells(0).FormattedValue.ToString
@@ -233,6 +227,8 @@ L0:
                         Me.grid.Rows(row).DefaultCellStyle.BackColor = Color.White
                         If rstat > 0 Then
                             Me.grid.Rows(row).Cells(0).Value = rstat.ToString
+                            ' Under Mono the next empty row to type into (see localDB.readDB).
+                            If Type.GetType("Mono.Runtime") IsNot Nothing Then CType(grid.DataSource, DataTable).Rows.Add()
                         End If
                     Else
                         Select Case rstat

@@ -384,6 +384,12 @@ Module localDB
             myreader.Close()
             myreader = Nothing
             mycmd = Nothing
+            ' Works around Mono's DataGridView, whose bound new row adds blank rows and loses the
+            ' typed record: there the view adds no rows, and an empty row at the end is typed into.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                mytable.DefaultView.AllowNew = False
+                mytable.Rows.Add(mytable.NewRow())
+            End If
 
             Form1.grid.DataSource = mytable
             Form1.storegridwidth = False
