@@ -227,8 +227,9 @@ L0:
                         Me.grid.Rows(row).DefaultCellStyle.BackColor = Color.White
                         If rstat > 0 Then
                             Me.grid.Rows(row).Cells(0).Value = rstat.ToString
-                            ' Under Mono the next empty row to type into (see localDB.readDB).
-                            If Type.GetType("Mono.Runtime") IsNot Nothing Then CType(grid.DataSource, DataTable).Rows.Add()
+                            ' A view that adds no rows (Mono, localDB.readDB) gets the next empty row.
+                            Dim shown As DataTable = grid.DataSource
+                            If Not shown.DefaultView.AllowNew Then shown.Rows.Add()
                         End If
                     Else
                         Select Case rstat
