@@ -31,6 +31,17 @@ Public Class Form1Tests
         Xdotool("mousemove --sync " & point.X & " " & point.Y & " click 1")
     End Sub
 
+    ''' <summary>
+    ''' The window shown with its table as after the start (whose loading is left out).
+    ''' </summary>
+    Private Shared Sub ShowTable()
+        localDB.readDB()
+        MainForm.Show()
+        MainForm.Timer1.Enabled = False
+        MainForm.frm_grpbox1.Visible = True
+        Xdotool("windowfocus --sync " & MainForm.Handle.ToString)
+    End Sub
+
     <Fact>
     Public Sub StartReadsSettingsAsksForKeysAndReopensTheLastProject()
         Dim file As String = NewProject("Start")
@@ -110,12 +121,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub NamesTypedIntoTheGridGetTheNextIdAndEscapeKeepsTheOldValue()
         NewProject("Bearbeiten")
-        localDB.readDB()
-        ' The window shown with its table as after the start (whose loading is left out).
-        MainForm.Show()
-        MainForm.Timer1.Enabled = False
-        MainForm.frm_grpbox1.Visible = True
-        Xdotool("windowfocus --sync " & MainForm.Handle.ToString)
+        ShowTable()
 
         ' The first record of an empty project, typed into the row to type into and left by Enter.
         ClickCell(1, 0)
@@ -142,6 +148,27 @@ Public Class Form1Tests
         localDB.readDB()
         Assert.Equal({"Alpha", "Beta"}, GridNames())
         Assert.Equal(3, MainForm.grid.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub NamesTypedIntoASortedGridChangeOnlyTheirOwnRecord()
+        NewProject("Sortiert")
+        Store("Alpha")
+        Store("Beta")
+        ShowTable()
+        MainForm.grid.Sort(MainForm.grid.Columns(1), ComponentModel.ListSortDirection.Ascending)
+
+        ' Sorted by name, the row to type into stands first; the new name sorts last.
+        ClickCell(1, 0)
+        Xdotool("type Zora")
+        Xdotool("key Return")
+        ' Alpha renamed so that its place moves.
+        ClickCell(1, 1)
+        Xdotool("type Zeta")
+        Xdotool("key Tab")
+        Assert.Equal({"Zeta", "Beta", "Zora"}, From id In {1, 2, 3} Select localDB.readrowDB(id).firma)
+        Assert.Equal({"Beta", "Zeta", "Zora"}, GridNames())
+        Assert.Equal(4, MainForm.grid.RowCount)
     End Sub
 
     <Fact>

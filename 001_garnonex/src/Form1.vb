@@ -139,6 +139,11 @@ L0:
                     e.Cancel = False
                     Dim rowid As String = grid.Rows(row).Cells(0).FormattedValue.ToString
                     grid.Rows(row).DefaultCellStyle.BackColor = Color.LightBlue
+                    ' Works around Mono's DataGridView, which commits the typed value while it still
+                    ' moves to the next cell: a sorted view moves the row first, and the value lands
+                    ' in another record. The edit stays open until grid_CellEndEdit.
+                    Dim edited As DataRowView = grid.Rows(row).DataBoundItem
+                    If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso edited.DataView.Sort <> "" Then edited.BeginEdit()
             End Select
         Catch ex As Exception
             fileoperations.WriteDebug("Beginne Tabellenfeld zu bearbeiten(Fehler): " & ex.ToString)
@@ -195,6 +200,7 @@ L0:
             Dim row As Integer = e.RowIndex
             Dim editcol As Integer = e.ColumnIndex
             Dim rowid As String = Me.grid.Rows(row).Cells(0).FormattedValue.ToString
+            Dim edited As DataRowView = Me.grid.Rows(row).DataBoundItem
             Select Case editcol
                 Case 0, 10, 11, 12, 13, 14, 15
                 Case Else
@@ -240,6 +246,16 @@ L0:
                                 fileoperations.WriteDebug("Zelle bearbeitet: Speicherfehler")
                                 MsgBox(tr.GetTrans(51), MsgBoxStyle.OkOnly, Form1.programName)
                         End Select
+                    End If
+                    ' Mono (see grid_CellBeginEdit): the values go into the row, and the view moves
+                    ' it to its sorted place, once the grid has moved on.
+                    If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso edited.Row.HasVersion(DataRowVersion.Proposed) Then
+                        Dim values As Object() = edited.Row.ItemArray
+                        edited.CancelEdit()
+                        Me.BeginInvoke(Sub()
+                                           edited.Row.ItemArray = values
+                                           repainttable()
+                                       End Sub)
                     End If
             End Select
         Catch ex As Exception
