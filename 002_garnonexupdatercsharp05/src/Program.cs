@@ -27,7 +27,7 @@ namespace garnonex_updater_csharp05
         WebClient Client = new WebClient();
         try
         {
-          Client.DownloadFile("http://map.example/gprs/internal/garnonex/bin/garnonex.ex$", "garnonex.ex$");
+          Client.DownloadFile("https://map.example/gprs/internal/garnonex/bin/garnonex.ex$", "garnonex.ex$");
           debugObj.WriteDebug("finished update download");
           Thread.Sleep(500);
         }
@@ -65,9 +65,9 @@ namespace garnonex_updater_csharp05
                 debugObj.WriteDebug("rename file from:" + newTempFile + " to " + currentFile);
                 File.Move(newTempFile, currentFile);
                 debugObj.WriteDebug("renamed existing ex$ to exe");
+                replacementCompleted = true;
                 File.Delete(backupOldFile);
                 debugObj.WriteDebug("deleted exe_old");
-                replacementCompleted = true;
               }
               catch (Exception eMoveRenewExe)
               {

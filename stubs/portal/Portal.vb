@@ -1,6 +1,7 @@
 ' Stand-in for the online portal (geocoder, address upload and delete, key check) and the update
 ' server, answering on this machine what the program's fixed URLs ask; hosts.sh points their hosts
 ' here. Start: mono portal.exe <folder of the offered build> [port, 80 if not given]
+' It also answers HTTPS on port 443 (the updater's download) with the certificate hosts.sh makes.
 ' The offered folder holds the new build as garnonex.exe and its version in version.txt.
 Imports System.Globalization
 Imports System.Net
@@ -20,6 +21,7 @@ Module Portal
                      Where line.Length > 0 Select line.Split(";"c)).ToArray()
         Dim listener As New HttpListener()
         listener.Prefixes.Add("http://*:" & port & "/")
+        listener.Prefixes.Add("https://*:443/")
         listener.Start()
         Console.WriteLine("portal stand-in on port " & port & ", offering " & offered)
         Do
