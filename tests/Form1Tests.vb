@@ -241,6 +241,19 @@ Public Class Form1Tests
             Assert.Equal({MainForm.tr.GetTrans(108)}, answers.Shown)
         End Using
         Assert.False(IO.File.Exists(debugFile))
+
+        ' The debug file can't be made (a folder holds its name): one message, no more.
+        IO.Directory.CreateDirectory(debugFile)
+        Try
+            Handle(MainForm, "DebuggingToolStripMenuItem1_Click")
+            Using answers As New Answers(DialogResult.OK)
+                fileoperations.WriteDebug("no file")
+                Assert.StartsWith(MainForm.tr.GetTrans(127), answers.Shown.Single())
+            End Using
+        Finally
+            Handle(MainForm, "DebuggingToolStripMenuItem1_Click")
+            IO.Directory.Delete(debugFile)
+        End Try
     End Sub
 
     <Fact>

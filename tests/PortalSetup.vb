@@ -2,8 +2,8 @@ Imports System.Net
 Imports System.Threading
 
 ''' <summary>
-''' The portal stand-in (stubs/portal), run for the tests on port 80, where hosts.sh points the
-''' hosts that the program's URLs name. It offers the build and version the tests put in Offered.
+''' The portal stand-in (stubs/portal), run for the tests on ports 80 and 443, where hosts.sh points
+''' the hosts that the program's URLs name. It offers the build and version the tests put in Offered.
 ''' </summary>
 Module PortalSetup
     Public ReadOnly Offered As String = Path.Combine(Path.GetTempPath(), "garnonex-offered")
@@ -37,7 +37,7 @@ Module PortalSetup
 End Module
 
 ''' <summary>
-''' In place of the portal, answers every request with one text, until disposed.
+''' In place of the portal, answers every HTTPS request with one text, until disposed.
 ''' </summary>
 Class FakePortal
     Implements IDisposable
@@ -46,7 +46,7 @@ Class FakePortal
 
     Sub New(ByVal answer As String)
         StopPortal()
-        listener.Prefixes.Add("http://*:80/")
+        listener.Prefixes.Add("https://*:443/")
         listener.Start()
         Dim serve As New Thread(
             Sub()

@@ -96,6 +96,27 @@ Public Class PortalTests
     End Sub
 
     <Fact>
+    Public Sub CoordinatesAreReadAlikeUnderADotDecimalCulture()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            NewProject("Punkt")
+            Dim exact As Integer = localDB.store_daten(0, "Exakt", "", "10115", "Berlin", "Hauptstr.", "5", "D", 0, "")
+            Dim several As Integer = localDB.store_daten(0, "Mehrere", "", "", "", "Hauptstr.", "5", "D", 0, "")
+            tools.geocode(exact)
+            tools.geocode(several)
+            Dim dialog As dlgEdit = ProgramForms.dlgEdit
+            dialog.thisid = several
+            Handle(dialog, "dlgEdit_Load")
+            Handle(dialog, "OK_Button_Click")
+            Assert.Equal({52.5321, 13.3849}, {localDB.readrowDB(exact).x_dec, localDB.readrowDB(exact).y_dec})
+            Assert.Equal({52.3992, 13.0614}, {localDB.readrowDB(several).x_dec, localDB.readrowDB(several).y_dec})
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TransmitAsksAboutRecordsAlreadyOnlineAndMarksThemOnline()
         NewProject("Senden")
         Store("Alpha")

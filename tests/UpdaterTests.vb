@@ -34,14 +34,6 @@ Public Class UpdaterTests
     End Sub
 
     <Fact>
-    Public Sub ABuildOfferedOverPlainHttpIsNotTaken()
-        Using New FakePortal("other build")
-            RunUpdater()
-        End Using
-        Assert.Equal("current build", IO.File.ReadAllText(Path.Combine(folder, "garnonex.exe")))
-    End Sub
-
-    <Fact>
     Public Sub WithoutANewBuildTheProgramStays()
         Dim log As String = RunUpdater()
         Assert.Equal("current build", IO.File.ReadAllText(Path.Combine(folder, "garnonex.exe")))

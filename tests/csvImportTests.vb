@@ -49,6 +49,15 @@ Public Class csvImportTests
     End Sub
 
     <Fact>
+    Public Sub AShortLastRowWithoutLineEndIsImported()
+        NewProject("Kurz")
+        Dim shown As List(Of String) = Import(Prepare(Csv.Substring(0, Csv.IndexOf("""Beta")) & """Gamma KG"";;""7"""), DialogResult.OK)
+        Assert.Equal({MainForm.tr.GetTrans(106) & "2" & MainForm.tr.GetTrans(107)}, shown)
+        Dim gamma As Form1.g_address = localDB.readrowDB(2)
+        Assert.Equal({"Gamma KG", "", "7", "", ""}, {gamma.firma, gamma.strasse, gamma.hausnummer, gamma.plz, gamma.land})
+    End Sub
+
+    <Fact>
     Public Sub DuplicatesAreAddedOrDiscardedAsChosen()
         For Each choice In {New With {.Index = 0, .Answer = DialogResult.Yes, .Count = 4},
                             New With {.Index = 1, .Answer = DialogResult.OK, .Count = 4},
@@ -95,9 +104,9 @@ Public Class csvImportTests
         NewProject("Kritisch")
         Dim dialog As csvImport = Prepare(bad)
         dialog.cmb_deplete.SelectedIndex = 2
-        Dim shown As List(Of String) = Import(dialog, DialogResult.No, DialogResult.OK, DialogResult.OK)
+        Dim shown As List(Of String) = Import(dialog, DialogResult.No, DialogResult.OK)
         Assert.Contains("drop ", shown(0))
-        Assert.Contains("drop ", shown(1))
+        Assert.Equal(MainForm.tr.GetTrans(106) & "2" & MainForm.tr.GetTrans(107), shown(1))
         localDB.readDB()
         Assert.Equal({"Alpha GmbH", "Gamma KG"}, GridNames())
 

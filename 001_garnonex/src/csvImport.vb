@@ -95,6 +95,8 @@ Public Class csvImport
                 If Len(tmptext) > 1 Then
                     If Strings.Right(tmptext, Len(eolstr)) = eolstr Then
                         linefeed = True
+                    Else
+                        linefeed = False
                     End If
                 End If
                 If Len(tmptext) > 0 And txtdelimiter = False And linefeed = True Then
@@ -407,11 +409,11 @@ Public Class csvImport
 
             End If
 
-            'bei Kopfzeile bei 0 sonst bei -1 anfangen zählen - weil dann mit der nächsten Zeile losgefahren wird.
+            ' Only stored records are counted, so the count starts at 0 with or without a header row.
             If chk_firstrowishead.Checked = True Then
                 accountcounter = 0
             Else
-                accountcounter = -1
+                accountcounter = 0
             End If
 
             'firma1, firma2, ort, plz,land, straße, hnr, posdesc
@@ -421,7 +423,7 @@ Public Class csvImport
                 Dim linefeed As Boolean
                 ' Same encoding as readheadline, so the mapped columns match the header that was
                 ' checked.
-                Dim readob As StreamReader = New StreamReader(filename, System.Text.Encoding.Default)
+                Using readob As StreamReader = New StreamReader(filename, System.Text.Encoding.Default)
 
                 linefeed = False
                 txtdelimiter = False
@@ -429,10 +431,10 @@ Public Class csvImport
                 tmpchar = Nothing
 
                 ' The outer loop handles one record per pass. The inner loop reads characters
-                ' until that record ends.
+                ' until that record ends, or the file does.
                 Do Until readob.EndOfStream
 
-                    Do While Not eol
+                    Do While Not eol And Not readob.EndOfStream
                         ' Only reading and quote checking are inside the Try. A failure is logged
                         ' and the loop goes on with the next character.
                         Try
@@ -504,6 +506,8 @@ Public Class csvImport
 
                         'Datensatz auseinander nehmen
                         tmpsplit = MySplit(tmpline, begrenzer, sep)
+                        ' A short row, such as an empty line, reads the fields it lacks as empty.
+                        tmpsplit = tmpsplit.Concat(Enumerable.Repeat("", headers.Length)).ToArray()
                         'Datensatz ablegen
                         If cmb_in_firma1.SelectedIndex > 0 Then
                             ' The index comes from itemnr, the column's position in the file, so
@@ -613,6 +617,8 @@ Public Class csvImport
                         End If
 
                         Dim strOutput As String
+                        ' A record with a critical character sequence is not stored.
+                        Dim rejected As Boolean = False
                         ' Values are cut before the check for critical characters. Company, city,
                         ' street and display text are cut to 100 characters, postcode and house
                         ' number to 10, country to 3.
@@ -630,6 +636,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If firma2.Length > 100 Then
                             firma2 = firma2.Substring(0, 100)
@@ -642,6 +649,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If ort.Length > 100 Then
                             ort = ort.Substring(0, 100)
@@ -654,6 +662,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If plz.Length > 10 Then
                             plz = plz.Substring(0, 10)
@@ -666,6 +675,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If land.Length > 3 Then
                             land = land.Substring(0, 3)
@@ -678,6 +688,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If strasse.Length > 100 Then
                             strasse = strasse.Substring(0, 100)
@@ -690,6 +701,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If hnr.Length > 10 Then
                             hnr = hnr.Substring(0, 10)
@@ -702,6 +714,7 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
                         If posdesc.Length > 100 Then
                             posdesc = posdesc.Substring(0, 100)
@@ -714,13 +727,16 @@ Public Class csvImport
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
+                            rejected = True
                         End If
 
                         Dim updateno As MsgBoxResult
 
                         updateno = MsgBoxResult.Yes
                         'Check if record is already present
-                        If localDB.CheckDouble(firma1, firma2, strasse, hnr, plz, ort, land, posdesc) Then
+                        If rejected Then
+                            updateno = MsgBoxResult.No
+                        ElseIf localDB.CheckDouble(firma1, firma2, strasse, hnr, plz, ort, land, posdesc) Then
                             Select Case cmb_deplete.SelectedIndex
                                 Case 0
                                     'ask
@@ -774,7 +790,7 @@ Public Class csvImport
                 Loop
 
                 'close file
-                readob.Close()
+                End Using
 
                 'feed the OS just in case there are any events lost
                 System.Windows.Forms.Application.DoEvents()

@@ -86,10 +86,9 @@ Public Class dlgEdit
                             ' x_merc|y_merc|x_dec|y_dec|land|ort|plz|strasse|hausnummer.
                             Me.myadr(i).x_merc = CInt(subParts(0))
                             Me.myadr(i).y_merc = CInt(subParts(1))
-                            ' The decimal point becomes a comma before CDbl, which parses with the
-                            ' current culture.
-                            Me.myadr(i).x_dec = CDbl(Replace(subParts(2), ".", ","))
-                            Me.myadr(i).y_dec = CDbl(Replace(subParts(3), ".", ","))
+                            ' The portal writes the decimals with a point, whatever the culture here.
+                            Me.myadr(i).x_dec = Double.Parse(subParts(2), Globalization.CultureInfo.InvariantCulture)
+                            Me.myadr(i).y_dec = Double.Parse(subParts(3), Globalization.CultureInfo.InvariantCulture)
                             Me.myadr(i).land = subParts(4)
                             Me.myadr(i).ort = subParts(5)
                             Me.myadr(i).plz = subParts(6)

@@ -134,7 +134,7 @@ Module fileoperations
         Dim count As Integer = 0
         Dim fileinfo As New FileInfo(path & "\grid.cfg")
         If fileinfo.Exists Then
-            Dim tdbfile As System.IO.StreamReader = File.OpenText(path & "\grid.cfg")
+            Using tdbfile As System.IO.StreamReader = File.OpenText(path & "\grid.cfg")
             Dim line As String
 
             Do While Not tdbfile.EndOfStream
@@ -146,7 +146,7 @@ Module fileoperations
 
                         ' Needs at least Form1.highfieldingrid + 1 comma-separated integers. Fewer
                         ' values, or a non-number, throw here, and nothing in this function
-                        ' catches it.
+                        ' catches it; Using still closes the file.
                         Dim tString As String = stripvalue(line)
                         Dim tArray() As String = Split(tString, ",")
                         Dim count2 As Integer = 0
@@ -156,7 +156,7 @@ Module fileoperations
                     End If
                 End If
             Loop
-            tdbfile.Close()
+            End Using
             Application.DoEvents()
         End If
         Application.DoEvents()
@@ -185,12 +185,12 @@ Module fileoperations
                 Try
                     Dim fs As System.IO.FileStream = System.IO.File.Create(filepath)
                     fs.Close()
+                    ' After the file has been created, the call repeats itself to take the
+                    ' append path.
+                    WriteDebug(message)
                 Catch ex As Exception
                     MsgBox(Form1.tr.GetTrans(127) & ex.ToString & Form1.tr.GetTrans(126), MsgBoxStyle.Critical, Form1.programName)
                 End Try
-                ' After the file has been created, the call repeats itself to take the append
-                ' path.
-                WriteDebug(message)
             End If
         End If
     End Sub
@@ -249,8 +249,8 @@ Module fileoperations
             ' without "=" is returned whole. An empty file makes ReadLine return Nothing,
             ' Substring then throws, and the catch yields "DE".
             result = sr.ReadLine
-            result = result.Substring(result.IndexOf("=") + 1)
             sr.Close()
+            result = result.Substring(result.IndexOf("=") + 1)
             WriteDebug("GetLanguage: Sprache ermittelt: " & result)
             Return result
         Catch ex As Exception
@@ -331,7 +331,7 @@ Module fileoperations
             WriteDebug("WriteKmlPosition: number:" & number.ToString & " - description:" & description & " - Lat:" & Lat.ToString & " Lon:" & Lon.ToString)
             WriteLineKML(vbTab & vbTab & "<Placemark>")
             WriteLineKML(vbTab & vbTab & vbTab & "<name>#" & number.ToString & "</name>")
-            WriteLineKML(vbTab & vbTab & vbTab & "<description>" & description & "</description>")
+            WriteLineKML(vbTab & vbTab & vbTab & "<description>" & Security.SecurityElement.Escape(description) & "</description>")
             WriteLineKML(vbTab & vbTab & vbTab & "<Point>")
             ' KML expects longitude,latitude,altitude. ToString follows the current culture, so
             ' commas become dots, e.g. Lat 48,5 and Lon 9,25 give "9.25,48.5,0".

@@ -173,6 +173,7 @@ Module localDB
             Return True
         Catch ex1 As Exception
             writeDebug("localDB: checktable (" & tablename & ") - Fehler: " & ex1.ToString)
+            disconnectcmddb()
             createtable(tablename)
             Return False
         Finally
@@ -525,8 +526,10 @@ Module localDB
                 tmpsql = tmpsql & "is_geocoded=3"
                 tmpsql = tmpsql & " where daten_id=" & daten_id.ToString
                 ' myret is set to 0 before sending because sendsql does not throw. Here 0 means
-                ' the update was sent, not that it changed a row.
+                ' the update was sent, not that it changed a row. sendsql opens its own
+                ' connection, so this one is closed first.
                 myret = 0
+                disconnectcmddb()
                 sendsql(tmpsql)
             End If
         Catch ex1 As Exception
@@ -721,9 +724,11 @@ Module localDB
                     tmpsql = tmpsql & ")"
                     myret = newid
                 End If
-                ' sendsql runs on its own connection and leaves Form1.DBCMD as Nothing, so nothing
-                ' after this line may use Form1.DBCMD. The disconnect in Finally then finds
-                ' Nothing and resets the state through its Catch.
+                ' sendsql runs on its own connection, so the one opened above is closed first.
+                ' sendsql leaves Form1.DBCMD as Nothing, so nothing after this line may use
+                ' Form1.DBCMD. The disconnect in Finally then finds Nothing and resets the state
+                ' through its Catch.
+                disconnectcmddb()
                 sendsql(tmpsql)
             End If
         Catch ex1 As Exception
@@ -833,15 +838,18 @@ Module localDB
 
     End Function
     ''' <summary>
-    ''' Unlike store_daten, no truncation, no critical-character check and no 9999 limit apply here,
-    ''' and no daten_id is supplied.
+    ''' Unlike store_daten, no truncation, no critical-character check and no 9999 limit apply here.
+    ''' The daten_id is the next free one, as store_daten takes it.
     ''' </summary>
     Public Sub InsertNewAdress(ByVal firma1 As String, ByVal firma2 As String, ByVal plz As String, ByVal ort As String, ByVal strasse As String, ByVal hausnummer As String, ByVal land As String, ByVal posdesc As String)
         'This subroutine allows you to create a new Record in the table "daten"
         Dim dboperation As String
+        connectcmddb()
+        Dim newid As Integer = selectnextid()
+        disconnectcmddb()
         dboperation = "INSERT INTO " _
-                    & "DATEN (firma1,firma2,plz,ort,strasse,hausnummer,land,posdesc) VALUES " _
-                    & "('" & escape_string(firma1) & "','" & escape_string(firma2) & "','" & escape_string(plz) & "','" _
+                    & "DATEN (daten_id,firma1,firma2,plz,ort,strasse,hausnummer,land,posdesc) VALUES " _
+                    & "(" & newid.ToString & ",'" & escape_string(firma1) & "','" & escape_string(firma2) & "','" & escape_string(plz) & "','" _
                     & escape_string(ort) & "','" & escape_string(strasse) & "','" & escape_string(hausnummer) & "','" _
                     & escape_string(land) & "','" & escape_string(posdesc) & "')"
         'Perform data operation

@@ -43,7 +43,7 @@ Module tools
             strUploadData = strUploadData & "&company_latm=" & enc(thisaddress.x_merc.ToString)
             strUploadData = strUploadData & "&company_lonm=" & enc(thisaddress.y_merc.ToString)
 
-            Dim strUploadUrl As String = "http://map.selvenia.de/rti/set_geocode_address.asp" & strUploadData
+            Dim strUploadUrl As String = "https://map.selvenia.de/rti/set_geocode_address.asp" & strUploadData
             Dim uploader As New System.Net.WebClient
             uploader.Encoding = System.Text.Encoding.Default
             uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
@@ -70,7 +70,7 @@ Module tools
         strUploadData = strUploadData & "&key_import=" & enc(Form1.rti_import_key)
         strUploadData = strUploadData & "&sessionkey=" & enc("garnonex")
 
-        Dim strUploadUrl As String = "http://map.selvenia.de/rti/set_geocode_address_delete.asp" & strUploadData
+        Dim strUploadUrl As String = "https://map.selvenia.de/rti/set_geocode_address_delete.asp" & strUploadData
         Dim uploader As New System.Net.WebClient
         uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
         Application.DoEvents()
@@ -107,7 +107,7 @@ Module tools
             strUploadData = strUploadData & "&city=" & enc(thisaddress.ort)
             strUploadData = strUploadData & "&country=" & PrepareCountryCode(enc(thisaddress.land), myid)
 
-            Dim strUploadUrl As String = "http://map.selvenia.de/rti/get_geocode.asp" & strUploadData
+            Dim strUploadUrl As String = "https://map.selvenia.de/rti/get_geocode.asp" & strUploadData
             Dim uploader As New System.Net.WebClient
             uploader.Encoding = System.Text.Encoding.Default
             uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
@@ -181,8 +181,8 @@ Module tools
                 Else
                     result.x_merc = rawarray2(0)
                     result.y_merc = rawarray2(1)
-                    result.x_dec = Replace(rawarray2(2), ".", ",")
-                    result.y_dec = Replace(rawarray2(3), ".", ",")
+                    result.x_dec = Double.Parse(rawarray2(2), Globalization.CultureInfo.InvariantCulture)
+                    result.y_dec = Double.Parse(rawarray2(3), Globalization.CultureInfo.InvariantCulture)
                     result.land = rawarray2(4)
                     result.ort = rawarray2(5)
                     result.plz = rawarray2(6)
@@ -209,7 +209,7 @@ Module tools
             For i = 1 To Len(instring)
                 ch = Asc(Mid(instring, i, 1))
                 Select Case ch
-                    Case 48 To 57, 97 To 122, 65 To 90, 33, 36, 39 To 43, 45 To 46, 61, 95
+                    Case 48 To 57, 97 To 122, 65 To 90, 33, 36, 39 To 42, 45 To 46, 61, 95
                         accum = accum & Chr(ch)
                     Case 32, 9, 13
                         accum = accum & "+"
@@ -305,7 +305,7 @@ Module tools
             strUploadData = strUploadData & "&sessionkey=" & enc("garnonex")
             strUploadData = strUploadData & "&key_import=" & enc(importKey)
 
-            Dim strUploadUrl As String = "http://map.selvenia.de/rti/check_firm_import_keys.asp" & strUploadData
+            Dim strUploadUrl As String = "https://map.selvenia.de/rti/check_firm_import_keys.asp" & strUploadData
             Dim response As String = ""
             Dim uploader As New System.Net.WebClient
             uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()

@@ -1,7 +1,7 @@
 ' Stand-in for the online portal (geocoder, address upload and delete, key check) and the update
 ' server, answering on this machine what the program's fixed URLs ask; hosts.sh points their hosts
 ' here. Start: mono portal.exe <folder of the offered build> [port, 80 if not given]
-' It also answers HTTPS on port 443 (the updater's download) with the certificate hosts.sh makes.
+' It also answers HTTPS on port 443 with the certificate hosts.sh makes.
 ' The offered folder holds the new build as garnonex.exe and its version in version.txt.
 Imports System.Globalization
 Imports System.Net
@@ -41,6 +41,12 @@ Module Portal
         ' The program encodes its values in the Windows code page (tools.enc).
         Dim query = HttpUtility.ParseQueryString(If(raw.Contains("?"), raw.Substring(raw.IndexOf("?") + 1), ""), Encoding.GetEncoding(1252))
         Console.WriteLine(context.Request.Url.AbsolutePath & " " & query.ToString())
+        ' As a server that takes keys and hands out builds would, it answers all but the version
+        ' check only over HTTPS.
+        If Not context.Request.IsSecureConnection AndAlso context.Request.Url.AbsolutePath.ToLowerInvariant() <> "/geocoder/version.asp" Then
+            context.Response.StatusCode = 403
+            Return
+        End If
         Select Case context.Request.Url.AbsolutePath.ToLowerInvariant()
             Case "/geocoder/version.asp"
                 Send(context, OfferedFile("version.txt"), Function(name) Encoding.UTF8.GetBytes("version=" & File.ReadAllText(name).Trim() & ";"))
