@@ -506,8 +506,9 @@ Public Class csvImport
 
                         'Datensatz auseinander nehmen
                         tmpsplit = MySplit(tmpline, begrenzer, sep)
-                        ' A short row, such as an empty line, reads the fields it lacks as empty.
-                        tmpsplit = tmpsplit.Concat(Enumerable.Repeat("", headers.Length)).ToArray()
+                        ' A short row, such as an empty line, reads the fields it lacks as empty. The
+                        ' mapping lists each column once, after an empty first entry.
+                        tmpsplit = tmpsplit.Concat(Enumerable.Repeat("", cmb_in_firma1.Items.Count)).ToArray()
                         'Datensatz ablegen
                         If cmb_in_firma1.SelectedIndex > 0 Then
                             ' The index comes from itemnr, the column's position in the file, so

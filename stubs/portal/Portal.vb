@@ -41,13 +41,14 @@ Module Portal
         ' The program encodes its values in the Windows code page (tools.enc).
         Dim query = HttpUtility.ParseQueryString(If(raw.Contains("?"), raw.Substring(raw.IndexOf("?") + 1), ""), Encoding.GetEncoding(1252))
         Console.WriteLine(context.Request.Url.AbsolutePath & " " & query.ToString())
+        Dim asked As String = context.Request.Url.AbsolutePath.ToLowerInvariant()
         ' As a server that takes keys and hands out builds would, it answers all but the version
         ' check only over HTTPS.
-        If Not context.Request.IsSecureConnection AndAlso context.Request.Url.AbsolutePath.ToLowerInvariant() <> "/geocoder/version.asp" Then
+        If Not context.Request.IsSecureConnection AndAlso asked <> "/geocoder/version.asp" Then
             context.Response.StatusCode = 403
             Return
         End If
-        Select Case context.Request.Url.AbsolutePath.ToLowerInvariant()
+        Select Case asked
             Case "/geocoder/version.asp"
                 Send(context, OfferedFile("version.txt"), Function(name) Encoding.UTF8.GetBytes("version=" & File.ReadAllText(name).Trim() & ";"))
             Case "/gprs/internal/garnonex/bin/garnonex.ex$"

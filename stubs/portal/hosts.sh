@@ -1,9 +1,9 @@
 #!/usr/bin/env bash
 # Points the hosts of the portal and update server URLs that the sources name at this machine,
 # where the stand-in server (Portal.vb) answers them. Needs root for /etc/hosts.
-# The updater fetches the new build over HTTPS: this also makes a certificate for these hosts,
-# which this machine trusts (update-ca-certificates, synced into Mono's store) and which the
-# stand-in's HttpListener serves on port 443 (httpcfg).
+# The keyed portal requests and the updater's download go over HTTPS: this also makes a
+# certificate for these hosts, which this machine trusts (update-ca-certificates, synced into
+# Mono's store) and which the stand-in's HttpListener serves on port 443 (httpcfg).
 cd "$(dirname "$0")/../.."
 hosts=$(grep -ohE 'https?://[^/"]+/(geocoder/version\.asp|rti/|gprs/)' 001_garnonex/src/*.vb 002_garnonexupdatercsharp05/src/*.cs |
   sed -E 's#https?://([^/]+)/.*#\1#' | sort -u)
