@@ -5,7 +5,7 @@ Public Class Form1Tests
     Private Shared Sub Search(ByVal field As Integer, ByVal text As String)
         MainForm.cmb_feldname.SelectedIndex = field
         MainForm.TextBox1.Text = text
-        Handle(MainForm, "Button1_Click")
+        Handle(MainForm, "btn_OK_Click")
     End Sub
 
     ''' <summary>
@@ -204,7 +204,7 @@ Public Class Form1Tests
         Search(0, "mm")
 
         Using answers As New Answers(DialogResult.Yes)
-            Handle(MainForm, "Button4_Click")
+            Handle(MainForm, "btn_DeleteDisplayed_Click")
             Assert.Equal({MainForm.tr.GetTrans(58)}, answers.Shown)
         End Using
         MainForm.cmb_filter.SelectedIndex = 1
@@ -269,7 +269,7 @@ Public Class Form1Tests
         Assert.Equal("123", IO.File.ReadAllText(ProgramFile("grid.cfg")).Split("="c, ","c)(2))
 
         Store("Beta")
-        Handle(MainForm, "Button5_Click")
+        Handle(MainForm, "btn_ReloadTable_Click")
         Assert.Equal({"Alpha", "Beta"}, GridNames())
         Assert.Equal(123, MainForm.grid.Columns(1).Width)
         Assert.Equal("123", IO.File.ReadAllText(ProgramFile("grid.cfg")).Split("="c, ","c)(2))

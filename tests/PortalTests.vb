@@ -26,7 +26,7 @@ Public Class PortalTests
         StoreAddresses()
         localDB.readDB()
         Using answers As New Answers(DialogResult.OK)
-            Handle(MainForm, "Button3_Click")
+            Handle(MainForm, "btn_GeocodeDisplayed_Click")
             Assert.Equal(Tr(167) & vbNewLine & vbNewLine & Tr(65) & ": 1" & vbNewLine & Tr(66) & ": 1" & vbNewLine &
                          Tr(168) & ": 1" & vbNewLine & Tr(67) & ": 1", answers.Shown.Single())
         End Using
@@ -88,7 +88,7 @@ Public Class PortalTests
         Handle(dialog, "dlgEdit_Load")
         Assert.Equal(2, dialog.ComboBox1.Items.Count)
         Using New Answers()
-            Handle(dialog, "Button1_Click")
+            Handle(dialog, "btn_OpenKML_Click")
         End Using
         Dim kml As String = IO.File.ReadAllText(ProgramFile("cyverex.kml"))
         Assert.Contains("<coordinates>13.3849,52.5321,0</coordinates>", kml)
@@ -125,7 +125,7 @@ Public Class PortalTests
         Handle(MainForm, "DeutschToolStripMenuItem_Click")
         MainForm.cmb_filter.SelectedIndex = 1
         Using answers As New Answers(DialogResult.Yes)
-            Handle(MainForm, "Button2_Click")
+            Handle(MainForm, "btn_ImportDisplayed_Click")
             Assert.Equal({"1" & Tr(152)}, answers.Shown)
         End Using
         MainForm.cmb_filter.SelectedIndex = 6

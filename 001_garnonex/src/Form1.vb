@@ -476,7 +476,7 @@ L0:
             btn_OK.Enabled = False
         End If
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
+    Private Sub btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         If Len(cmb_feldname.Text) = 0 Then
             MsgBox(tr.GetTrans(56), MsgBoxStyle.Critical, tr.GetTrans(54))
             Exit Sub
@@ -538,7 +538,7 @@ L0:
         End If
 
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_DeleteDisplayed.Click
+    Private Sub btn_DeleteDisplayed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_DeleteDisplayed.Click
         If MsgBox(tr.GetTrans(58), MsgBoxStyle.YesNo, Form1.programName) = MsgBoxResult.Yes Then
             Me.DisableControls()
             walkgrid(walkmode.delete)
@@ -626,7 +626,7 @@ L0:
         Me.setTextStatus("")
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_GeocodeDisplayed.Click
+    Private Sub btn_GeocodeDisplayed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_GeocodeDisplayed.Click
         Me.DisableControls()
         walkgrid(walkmode.geocode)
         Me.EnableControls()
@@ -669,7 +669,7 @@ L0:
         End If
 
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ReloadTable.Click
+    Private Sub btn_ReloadTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ReloadTable.Click
         localDB.readDB(0, 100, lastwheresql)
         Me.setStatusbar(0)
         Me.setTextStatus("")
@@ -717,7 +717,7 @@ L0:
     Private Sub grid_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles grid.Sorted
         repainttable()
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ImportDisplayed.Click
+    Private Sub btn_ImportDisplayed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ImportDisplayed.Click
         ' Counts the records under the current filter that are already online, so the user can
         ' confirm before they are sent again.
         Dim onlinedeleted As Integer = localDB.GetCountOnline(Me.lastwheresql)

@@ -16,7 +16,7 @@ Public Class csvImport
         Me.Close()
 
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_open.Click
+    Private Sub btn_open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_open.Click
         openfile.Multiselect = False
         openfile.ShowDialog()
     End Sub

@@ -116,7 +116,7 @@ Public Class dlgEdit
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OpenKML.Click
+    Private Sub btn_OpenKML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OpenKML.Click
 
         Try
             If CreateKML() Then
