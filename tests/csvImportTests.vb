@@ -64,7 +64,7 @@ Public Class csvImportTests
                             New With {.Index = 2, .Answer = DialogResult.OK, .Count = 3}}
             NewProject("Dubletten")
             Dim dialog As csvImport = Prepare(Csv)
-            dialog.cmb_deplete.SelectedIndex = choice.Index
+            dialog.cmb_duplicates.SelectedIndex = choice.Index
             Import(dialog, choice.Answer, DialogResult.OK)
             localDB.readDB()
             Assert.Equal(choice.Count, GridNames().Length)
@@ -75,7 +75,7 @@ Public Class csvImportTests
     Public Sub DefaultTextsFillEmptyFieldsOrEveryField()
         NewProject("Vorgaben")
         Dim dialog As csvImport = Prepare(Csv)
-        dialog.cmb_deplete.SelectedIndex = 2
+        dialog.cmb_duplicates.SelectedIndex = 2
         dialog.tb_def_strasse.Text = "unbekannt"
         dialog.chk_def_Strasse.Checked = True
         dialog.tb_def_posdesc.Text = "Zentrale"
@@ -92,7 +92,7 @@ Public Class csvImportTests
         Store("Alt")
         Dim dialog As csvImport = Prepare(Csv)
         dialog.rb_delete.Checked = True
-        dialog.cmb_deplete.SelectedIndex = 2
+        dialog.cmb_duplicates.SelectedIndex = 2
         Import(dialog, DialogResult.OK)
         localDB.readDB()
         Assert.Equal({"Alpha GmbH", "Beta AG", "Gamma KG"}, GridNames())
@@ -103,7 +103,7 @@ Public Class csvImportTests
         Dim bad As String = Csv.Replace("""Marktplatz""", """drop table""")
         NewProject("Kritisch")
         Dim dialog As csvImport = Prepare(bad)
-        dialog.cmb_deplete.SelectedIndex = 2
+        dialog.cmb_duplicates.SelectedIndex = 2
         Dim shown As List(Of String) = Import(dialog, DialogResult.No, DialogResult.OK)
         Assert.Contains("drop ", shown(0))
         Assert.Equal(MainForm.tr.GetTrans(106) & "2" & MainForm.tr.GetTrans(107), shown(1))

@@ -481,7 +481,7 @@ L0:
             MsgBox(tr.GetTrans(56), MsgBoxStyle.Critical, tr.GetTrans(54))
             Exit Sub
         End If
-        Dim sized = ""
+        Dim wheresql = ""
         Me.Label3.Text = ""
         If TextBox1.Text = "" Then
             'Nach leeren Feldern Suchen
@@ -489,17 +489,17 @@ L0:
                 Case tr.GetTrans(43)
                     ' Matches records where either company field is empty. Fields that are null
                     ' are not matched by ''.
-                    sized = "where firma1 ='' or firma2=''"
+                    wheresql = "where firma1 ='' or firma2=''"
                 Case tr.GetTrans(44)
-                    sized = "where plz = ''"
+                    wheresql = "where plz = ''"
                 Case tr.GetTrans(45)
-                    sized = "where ort = ''"
+                    wheresql = "where ort = ''"
                 Case tr.GetTrans(46)
-                    sized = "where land = ''"
+                    wheresql = "where land = ''"
                 Case tr.GetTrans(47)
-                    sized = "where strasse = ''"
+                    wheresql = "where strasse = ''"
                 Case tr.GetTrans(48)
-                    sized = "where posdesc = ''"
+                    wheresql = "where posdesc = ''"
 
             End Select
 
@@ -509,29 +509,29 @@ L0:
             Select Case cmb_feldname.Text
                 Case tr.GetTrans(43)
                     ' The % signs on both sides match the text anywhere in the field.
-                    sized = "where firma1 like '%" & searchtext & "%' or firma2 like '%" & searchtext & "%'"
+                    wheresql = "where firma1 like '%" & searchtext & "%' or firma2 like '%" & searchtext & "%'"
                 Case tr.GetTrans(44)
-                    sized = "where plz like '%" & searchtext & "%'"
+                    wheresql = "where plz like '%" & searchtext & "%'"
                 Case tr.GetTrans(45)
-                    sized = "where ort like '%" & searchtext & "%'"
+                    wheresql = "where ort like '%" & searchtext & "%'"
                 Case tr.GetTrans(46)
-                    sized = "where land like '%" & searchtext & "%'"
+                    wheresql = "where land like '%" & searchtext & "%'"
                 Case tr.GetTrans(47)
-                    sized = "where strasse like '%" & searchtext & "%'"
+                    wheresql = "where strasse like '%" & searchtext & "%'"
                 Case tr.GetTrans(48)
-                    sized = "where posdesc like '%" & searchtext & "%'"
+                    wheresql = "where posdesc like '%" & searchtext & "%'"
             End Select
         End If
 
         ' Empty here means no field name matched, so the previous filter stays in force.
-        If Len(sized) = 0 Then
+        If Len(wheresql) = 0 Then
             MsgBox(tr.GetTrans(57), MsgBoxStyle.Critical, tr.GetTrans(54))
             Exit Sub
         Else
             ' Stored so later reloads after delete, edit or import keep this search.
-            lastwheresql = sized
+            lastwheresql = wheresql
             Me.Cursor = Cursors.WaitCursor
-            localDB.readDB(0, 100, sized)
+            localDB.readDB(0, 100, wheresql)
             Me.Cursor = Cursors.Default
             Me.setStatusbar(0)
             Me.setTextStatus("")
@@ -550,11 +550,11 @@ L0:
         Dim row As Integer = 0
         Dim id As Integer
         Dim code_result As Integer = 0
-        Dim r_found As Integer = 0
-        Dim r_mult As Integer = 0
-        Dim r_notfound As Integer = 0
+        Dim r_exact As Integer = 0
+        Dim r_unexact As Integer = 0
+        Dim r_multiple As Integer = 0
         Dim r_error As Integer = 0
-        Dim r_na As Integer = 0
+        Dim r_notfound As Integer = 0
         Dim rowid As String
         Dim max As Integer = grid.RowCount - 1
         Dim percentage As Integer
@@ -587,13 +587,13 @@ L0:
                         ' error. The summary box below shows the first four counters.
                         Select Case code_result
                             Case 1
-                                r_found += 1
+                                r_exact += 1
                             Case 2
-                                r_mult += 1
+                                r_unexact += 1
                             Case 3
-                                r_notfound += 1
+                                r_multiple += 1
                             Case 4
-                                r_na += 1
+                                r_notfound += 1
                             Case Else
                                 r_error += 1
                         End Select
@@ -608,7 +608,7 @@ L0:
         Next
         If modus = walkmode.geocode Then
             'DisplayBox
-            MsgBox(tr.GetTrans(167) & vbNewLine & vbNewLine & tr.GetTrans(65) & ": " & r_found.ToString & vbNewLine & tr.GetTrans(66) & ": " & r_mult.ToString & vbNewLine & tr.GetTrans(168) & ": " & r_notfound.ToString & vbNewLine & tr.GetTrans(67) & ": " & r_na.ToString, MsgBoxStyle.Information, Form1.programName)
+            MsgBox(tr.GetTrans(167) & vbNewLine & vbNewLine & tr.GetTrans(65) & ": " & r_exact.ToString & vbNewLine & tr.GetTrans(66) & ": " & r_unexact.ToString & vbNewLine & tr.GetTrans(168) & ": " & r_multiple.ToString & vbNewLine & tr.GetTrans(67) & ": " & r_notfound.ToString, MsgBoxStyle.Information, Form1.programName)
 
         End If
         Me.Cursor = Cursors.Default

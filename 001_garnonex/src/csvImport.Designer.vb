@@ -79,8 +79,8 @@ Partial Class csvImport
         Me.L_step5 = New System.Windows.Forms.Label()
         Me.btn_importstart = New System.Windows.Forms.Button()
         Me.grp5 = New System.Windows.Forms.GroupBox()
-        Me.L_deplete = New System.Windows.Forms.Label()
-        Me.cmb_deplete = New System.Windows.Forms.ComboBox()
+        Me.L_duplicates = New System.Windows.Forms.Label()
+        Me.cmb_duplicates = New System.Windows.Forms.ComboBox()
         Me.rb_append = New System.Windows.Forms.RadioButton()
         Me.rb_delete = New System.Windows.Forms.RadioButton()
         Me.L_step6 = New System.Windows.Forms.Label()
@@ -662,8 +662,8 @@ Partial Class csvImport
         '
         'grp5
         '
-        Me.grp5.Controls.Add(Me.L_deplete)
-        Me.grp5.Controls.Add(Me.cmb_deplete)
+        Me.grp5.Controls.Add(Me.L_duplicates)
+        Me.grp5.Controls.Add(Me.cmb_duplicates)
         Me.grp5.Controls.Add(Me.rb_append)
         Me.grp5.Controls.Add(Me.rb_delete)
         Me.grp5.Location = New System.Drawing.Point(176, 530)
@@ -673,23 +673,23 @@ Partial Class csvImport
         Me.grp5.TabStop = False
         Me.grp5.Text = "Importoptionen"
         '
-        'L_deplete
+        'L_duplicates
         '
-        Me.L_deplete.AutoSize = True
-        Me.L_deplete.Location = New System.Drawing.Point(14, 47)
-        Me.L_deplete.Name = "L_deplete"
-        Me.L_deplete.Size = New System.Drawing.Size(54, 13)
-        Me.L_deplete.TabIndex = 3
-        Me.L_deplete.Text = "L_deplete"
+        Me.L_duplicates.AutoSize = True
+        Me.L_duplicates.Location = New System.Drawing.Point(14, 47)
+        Me.L_duplicates.Name = "L_duplicates"
+        Me.L_duplicates.Size = New System.Drawing.Size(54, 13)
+        Me.L_duplicates.TabIndex = 3
+        Me.L_duplicates.Text = "L_duplicates"
         '
-        'cmb_deplete
+        'cmb_duplicates
         '
-        Me.cmb_deplete.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_deplete.FormattingEnabled = True
-        Me.cmb_deplete.Location = New System.Drawing.Point(272, 44)
-        Me.cmb_deplete.Name = "cmb_deplete"
-        Me.cmb_deplete.Size = New System.Drawing.Size(148, 21)
-        Me.cmb_deplete.TabIndex = 2
+        Me.cmb_duplicates.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmb_duplicates.FormattingEnabled = True
+        Me.cmb_duplicates.Location = New System.Drawing.Point(272, 44)
+        Me.cmb_duplicates.Name = "cmb_duplicates"
+        Me.cmb_duplicates.Size = New System.Drawing.Size(148, 21)
+        Me.cmb_duplicates.TabIndex = 2
         '
         'rb_append
         '
@@ -897,7 +897,7 @@ Partial Class csvImport
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents HilfeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents HilfeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents L_deplete As System.Windows.Forms.Label
-    Friend WithEvents cmb_deplete As System.Windows.Forms.ComboBox
+    Friend WithEvents L_duplicates As System.Windows.Forms.Label
+    Friend WithEvents cmb_duplicates As System.Windows.Forms.ComboBox
     Friend WithEvents L_importCheck As System.Windows.Forms.Label
 End Class

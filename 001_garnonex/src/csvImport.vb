@@ -181,7 +181,7 @@ Public Class csvImport
         grp5.Text = Form1.tr.GetTrans(99)
         rb_delete.Text = Form1.tr.GetTrans(95)
         rb_append.Text = Form1.tr.GetTrans(96)
-        L_deplete.Text = Form1.tr.GetTrans(159)
+        L_duplicates.Text = Form1.tr.GetTrans(159)
         btn_importstart.Text = Form1.tr.GetTrans(97)
         btn_close.Text = Form1.tr.GetTrans(98)
         ToolStripStatusLabel1.Text = Form1.tr.GetTrans(100)
@@ -212,12 +212,12 @@ Public Class csvImport
         openfile.DefaultExt = ".csv"
         openfile.Filter = Form1.tr.GetTrans(154) & "|*.csv|" & Form1.tr.GetTrans(155) & "|*.*"
 
-        cmb_deplete.Items.Clear()
-        cmb_deplete.Items.Add(CStr(CType(Form1.tr.GetTrans(160), Char())))
-        cmb_deplete.Items.Add(CStr(CType(Form1.tr.GetTrans(161), Char())))
-        cmb_deplete.Items.Add(CStr(CType(Form1.tr.GetTrans(162), Char())))
+        cmb_duplicates.Items.Clear()
+        cmb_duplicates.Items.Add(CStr(CType(Form1.tr.GetTrans(160), Char())))
+        cmb_duplicates.Items.Add(CStr(CType(Form1.tr.GetTrans(161), Char())))
+        cmb_duplicates.Items.Add(CStr(CType(Form1.tr.GetTrans(162), Char())))
         ' Index 0 is the asking choice in the duplicate handling of the import.
-        cmb_deplete.SelectedIndex = 0
+        cmb_duplicates.SelectedIndex = 0
         filebox.Text = ""
         checkconditions()
         resetheaders()
@@ -243,10 +243,10 @@ Public Class csvImport
         'ignore any key
         e.KeyChar = Nothing
     End Sub
-    Private Sub fillheaders(ByVal tho As Object)
+    Private Sub fillheaders(ByVal combo As Object)
         Dim i As Integer
         Dim quot As String
-        Dim w As String
+        Dim headername As String
         quot = cmb_begrenzer.Text
         If quot = """" Then
             quot = """"
@@ -255,24 +255,24 @@ Public Class csvImport
         Else
             quot = ""
         End If
-        tho.Items.clear
+        combo.Items.clear
         i = 0
-        w = ""
+        headername = ""
         For i = 0 To 4999
             If headers(i).filled = True Then
-                w = headers(i).name
+                headername = headers(i).name
                 ' Only " and ' are stripped, one from each end of a header name. With the third
                 ' delimiter entry, names stay as read. Example: "Ort" becomes Ort.
                 If (Len(quot)) > 0 Then
-                    If Strings.Left(w, 1) = quot Then w = Strings.Right(w, Len(w) - 1)
-                    If Strings.Right(w, 1) = quot Then w = Strings.Left(w, Len(w) - 1)
+                    If Strings.Left(headername, 1) = quot Then headername = Strings.Right(headername, Len(headername) - 1)
+                    If Strings.Right(headername, 1) = quot Then headername = Strings.Left(headername, Len(headername) - 1)
                 End If
-                tho.items.add(w)
+                combo.items.add(headername)
             End If
         Next
         ' Clearing Text leaves no entry selected (SelectedIndex -1). The import treats this like
         ' slot 0, as unmapped.
-        tho.text = ""
+        combo.text = ""
     End Sub
     Private Sub btn_importcheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_importcheck.Click
         Dim counter As Integer
@@ -342,7 +342,7 @@ Public Class csvImport
     End Sub
 
     Private Sub btn_importstart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_importstart.Click
-        Dim linecounter As Integer
+        Dim charcounter As Integer
         Dim begrenzer As String
         Dim eolstr As String
         Dim txtdelimiter As Boolean
@@ -372,7 +372,7 @@ Public Class csvImport
             ' DoEvents runs during the import. The controls, Close included, are disabled so that
             ' no second import starts and the form does not close while the file is being read.
             DisableControls()
-            linecounter = 0
+            charcounter = 0
             accountcounter = 0
             begrenzer = cmb_begrenzer.Text
             filename = filebox.Text
@@ -398,7 +398,7 @@ Public Class csvImport
                 Case 1
                     eolstr = vbCr
             End Select
-            linecounter = 0
+            charcounter = 0
             eol = False
 
 
@@ -439,8 +439,7 @@ Public Class csvImport
                         ' and the loop goes on with the next character.
                         Try
                             tmpchar = ChrW(readob.Read())
-                            ' linecounter counts characters read, not lines.
-                            linecounter += 1
+                            charcounter += 1
                             If CStr(tmpchar) = cmb_begrenzer.Text Then
                                 If cmb_begrenzer.Text = Form1.tr.GetTrans(73) Then
                                     txtdelimiter = False
@@ -738,7 +737,7 @@ Public Class csvImport
                         If rejected Then
                             updateno = MsgBoxResult.No
                         ElseIf localDB.CheckDouble(firma1, firma2, strasse, hnr, plz, ort, land, posdesc) Then
-                            Select Case cmb_deplete.SelectedIndex
+                            Select Case cmb_duplicates.SelectedIndex
                                 Case 0
                                     'ask
                                     updateno = MsgBox(Form1.tr.GetTrans(157) & vbNewLine & vbNewLine & _

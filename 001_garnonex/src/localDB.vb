@@ -39,66 +39,66 @@ Module localDB
     End Function
     ''' <summary>
     ''' Adds each missing column of daten; existing columns keep their type and data. The daten
-    ''' table must exist beforehand, since checkrow treats a missing table like a missing column.
+    ''' table must exist beforehand, since checkcolumn treats a missing table like a missing column.
     ''' </summary>
     Public Sub checkDB()
-        If Not checkrow("poi_id_r", "daten") Then
-            createrow("poi_id_r", "daten", dbtypes.int)
+        If Not checkcolumn("poi_id_r", "daten") Then
+            createcolumn("poi_id_r", "daten", dbtypes.int)
         End If
-        If Not checkrow("firma1", "daten") Then
-            createrow("firma1", "daten", dbtypes.varchar_100)
+        If Not checkcolumn("firma1", "daten") Then
+            createcolumn("firma1", "daten", dbtypes.varchar_100)
         End If
-        If Not checkrow("firma2", "daten") Then
-            createrow("firma2", "daten", dbtypes.varchar_100)
+        If Not checkcolumn("firma2", "daten") Then
+            createcolumn("firma2", "daten", dbtypes.varchar_100)
         End If
-        If Not checkrow("plz", "daten") Then
-            createrow("plz", "daten", dbtypes.varchar_10)
+        If Not checkcolumn("plz", "daten") Then
+            createcolumn("plz", "daten", dbtypes.varchar_10)
         End If
-        If Not checkrow("ort", "daten") Then
-            createrow("ort", "daten", dbtypes.varchar_100)
+        If Not checkcolumn("ort", "daten") Then
+            createcolumn("ort", "daten", dbtypes.varchar_100)
         End If
-        If Not checkrow("strasse", "daten") Then
-            createrow("strasse", "daten", dbtypes.varchar_100)
+        If Not checkcolumn("strasse", "daten") Then
+            createcolumn("strasse", "daten", dbtypes.varchar_100)
         End If
-        If Not checkrow("hausnummer", "daten") Then
-            createrow("hausnummer", "daten", dbtypes.varchar_10)
+        If Not checkcolumn("hausnummer", "daten") Then
+            createcolumn("hausnummer", "daten", dbtypes.varchar_10)
         End If
-        If Not checkrow("land", "daten") Then
-            createrow("land", "daten", dbtypes.varchar_3)
+        If Not checkcolumn("land", "daten") Then
+            createcolumn("land", "daten", dbtypes.varchar_3)
         End If
-        If Not checkrow("showonmap", "daten") Then
-            createrow("showonmap", "daten", dbtypes.int)
+        If Not checkcolumn("showonmap", "daten") Then
+            createcolumn("showonmap", "daten", dbtypes.int)
         End If
-        If Not checkrow("posdesc", "daten") Then
-            createrow("posdesc", "daten", dbtypes.varchar_100)
+        If Not checkcolumn("posdesc", "daten") Then
+            createcolumn("posdesc", "daten", dbtypes.varchar_100)
         End If
-        If Not checkrow("xpos", "daten") Then
-            createrow("xpos", "daten", dbtypes.float)
+        If Not checkcolumn("xpos", "daten") Then
+            createcolumn("xpos", "daten", dbtypes.float)
         End If
-        If Not checkrow("ypos", "daten") Then
-            createrow("ypos", "daten", dbtypes.float)
+        If Not checkcolumn("ypos", "daten") Then
+            createcolumn("ypos", "daten", dbtypes.float)
         End If
-        If Not checkrow("xposm", "daten") Then
-            createrow("xposm", "daten", dbtypes.int)
+        If Not checkcolumn("xposm", "daten") Then
+            createcolumn("xposm", "daten", dbtypes.int)
         End If
-        If Not checkrow("yposm", "daten") Then
-            createrow("yposm", "daten", dbtypes.int)
+        If Not checkcolumn("yposm", "daten") Then
+            createcolumn("yposm", "daten", dbtypes.int)
         End If
-        If Not checkrow("is_geocoded", "daten") Then
-            createrow("is_geocoded", "daten", dbtypes.int)
+        If Not checkcolumn("is_geocoded", "daten") Then
+            createcolumn("is_geocoded", "daten", dbtypes.int)
         End If
-        If Not checkrow("is_online", "daten") Then
-            createrow("is_online", "daten", dbtypes.int)
+        If Not checkcolumn("is_online", "daten") Then
+            createcolumn("is_online", "daten", dbtypes.int)
         End If
-        If Not checkrow("mresult", "daten") Then
-            createrow("mresult", "daten", dbtypes.memo)
+        If Not checkcolumn("mresult", "daten") Then
+            createcolumn("mresult", "daten", dbtypes.memo)
         End If
     End Sub
     ''' <summary>
     ''' Maps the enum to a Jet column type; datetime is stored as varchar(10). A value not listed
     ''' adds nothing.
     ''' </summary>
-    Private Sub createrow(ByVal row As String, ByVal tablename As String, ByVal type As dbtypes)
+    Private Sub createcolumn(ByVal column As String, ByVal tablename As String, ByVal type As dbtypes)
         Dim thistype As String = ""
         Dim tmpsql As String
         Select Case type
@@ -125,17 +125,17 @@ Module localDB
             Case Else
                 Exit Sub
         End Select
-        tmpsql = "alter table " & tablename & " add " & row & " " & thistype
+        tmpsql = "alter table " & tablename & " add " & column & " " & thistype
         sendsql(tmpsql)
     End Sub
     ''' <summary>
     ''' A column counts as present when selecting it succeeds; its data is not read. Any failure,
     ''' including a failed connection, returns False, and checkDB then tries to add the column.
     ''' </summary>
-    Private Function checkrow(ByVal rowname As String, ByVal tablename As String) As Boolean
+    Private Function checkcolumn(ByVal columnname As String, ByVal tablename As String) As Boolean
         Try
             connectcmddb()
-            Dim tmpsql As String = "select " & rowname & " from " & tablename
+            Dim tmpsql As String = "select " & columnname & " from " & tablename
             Dim mycmd As New System.Data.OleDb.OleDbCommand(tmpsql, Form1.DBCMD)
             mycmd.CommandTimeout = 20
             Dim myreader As System.Data.OleDb.OleDbDataReader = mycmd.ExecuteReader(CommandBehavior.SingleResult)
@@ -249,7 +249,7 @@ Module localDB
             ' Column names come from the translation table. The same GetTrans keys must be used
             ' when filling rows and setting widths below. Two equal translations would make
             ' AddRange throw.
-            Dim mytable As New DataTable("KOSTEN")
+            Dim mytable As New DataTable("daten")
             Dim id As New DataColumn("ID", GetType(System.Int32))
             Dim firma1 As New DataColumn(Form1.tr.GetTrans(43))
             Dim firma2 As New DataColumn(Form1.tr.GetTrans(43) + "2")
@@ -276,20 +276,20 @@ Module localDB
                 .AddRange(New DataColumn() {posdesc, lat, lon, latm, lonm, percentindicator, statindicator})
             End With
             mydatabase.Tables.Add(mytable)
-            Dim mystr1 As String
-            Dim mystr2 As String
-            Dim mystr3 As String
+            Dim selectsql As String
+            Dim countsql As String
+            Dim countallsql As String
             ' wheresql is appended as raw SQL after the table name, so it must be empty or start
             ' with "where". It is used unchanged in the count below, so the progress total matches
             ' the rows read.
-            mystr1 = "select * from daten " & wheresql & " order by firma1"
-            mystr2 = "select count(*) as mcounter1 from daten " & wheresql
-            mystr3 = "select count(*) as mcounter2 from daten "
+            selectsql = "select * from daten " & wheresql & " order by firma1"
+            countsql = "select count(*) as mcounter1 from daten " & wheresql
+            countallsql = "select count(*) as mcounter2 from daten "
             Dim myrows As Integer
             Dim myrowsall As Integer
             myrows = 0
             myrowsall = 0
-            Dim mycmd1 As New System.Data.OleDb.OleDbCommand(mystr2, Form1.DBCMD)
+            Dim mycmd1 As New System.Data.OleDb.OleDbCommand(countsql, Form1.DBCMD)
             mycmd1.CommandTimeout = 20
             Dim myreader1 As System.Data.OleDb.OleDbDataReader = mycmd1.ExecuteReader(CommandBehavior.SingleResult)
             If myreader1.HasRows = True Then
@@ -301,7 +301,7 @@ Module localDB
             myreader1.Close()
             myreader1 = Nothing
             mycmd1 = Nothing
-            Dim mycmd2 As New System.Data.OleDb.OleDbCommand(mystr3, Form1.DBCMD)
+            Dim mycmd2 As New System.Data.OleDb.OleDbCommand(countallsql, Form1.DBCMD)
             mycmd2.CommandTimeout = 20
             Dim myreader2 As System.Data.OleDb.OleDbDataReader = mycmd2.ExecuteReader(CommandBehavior.SingleResult)
             If myreader2.HasRows = True Then
@@ -319,7 +319,7 @@ Module localDB
             percentagegridspace = percentageoffset_high - percentageoffset_low
             myreadvalue = 0
             percentagevalue = 0
-            Dim mycmd As New System.Data.OleDb.OleDbCommand(mystr1, Form1.DBCMD)
+            Dim mycmd As New System.Data.OleDb.OleDbCommand(selectsql, Form1.DBCMD)
             mycmd.CommandTimeout = 20
             Dim myreader As System.Data.OleDb.OleDbDataReader = mycmd.ExecuteReader(CommandBehavior.SingleResult)
             If myreader.HasRows = True Then
