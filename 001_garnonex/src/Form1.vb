@@ -913,27 +913,27 @@ L0:
 
         cmb_filter.Items.Clear()
         ' The order of these items defines the indices handled in cmb_filter_SelectedIndexChanged.
-        cmb_filter.Items.Add(New String(tr.GetTrans(34)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(35)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(36)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(37)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(38)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(39)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(40)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(41)))
-        cmb_filter.Items.Add(New String(tr.GetTrans(42)))
+        cmb_filter.Items.Add(tr.GetTrans(34))
+        cmb_filter.Items.Add(tr.GetTrans(35))
+        cmb_filter.Items.Add(tr.GetTrans(36))
+        cmb_filter.Items.Add(tr.GetTrans(37))
+        cmb_filter.Items.Add(tr.GetTrans(38))
+        cmb_filter.Items.Add(tr.GetTrans(39))
+        cmb_filter.Items.Add(tr.GetTrans(40))
+        cmb_filter.Items.Add(tr.GetTrans(41))
+        cmb_filter.Items.Add(tr.GetTrans(42))
 
         ' Setting the index after Clear raises SelectedIndexChanged. Index 0 does not load the
         ' table.
         cmb_filter.SelectedIndex = 0
 
         cmb_feldname.Items.Clear()
-        cmb_feldname.Items.Add(New String(tr.GetTrans(43)))
-        cmb_feldname.Items.Add(New String(tr.GetTrans(44)))
-        cmb_feldname.Items.Add(New String(tr.GetTrans(45)))
-        cmb_feldname.Items.Add(New String(tr.GetTrans(46)))
-        cmb_feldname.Items.Add(New String(tr.GetTrans(47)))
-        cmb_feldname.Items.Add(New String(tr.GetTrans(48)))
+        cmb_feldname.Items.Add(tr.GetTrans(43))
+        cmb_feldname.Items.Add(tr.GetTrans(44))
+        cmb_feldname.Items.Add(tr.GetTrans(45))
+        cmb_feldname.Items.Add(tr.GetTrans(46))
+        cmb_feldname.Items.Add(tr.GetTrans(47))
+        cmb_feldname.Items.Add(tr.GetTrans(48))
 
         cmb_feldname.SelectedIndex = 0
 

@@ -190,7 +190,7 @@ Public Class csvImport
         cmb_begrenzer.Items.Clear()
         cmb_begrenzer.Items.Add("""")
         cmb_begrenzer.Items.Add("'")
-        cmb_begrenzer.Items.Add(CStr(CType(Form1.tr.GetTrans(73), Char())))
+        cmb_begrenzer.Items.Add(Form1.tr.GetTrans(73))
         cmb_begrenzer.Text = """"
 
         cmb_trenner.Items.Clear()
@@ -213,9 +213,9 @@ Public Class csvImport
         openfile.Filter = Form1.tr.GetTrans(154) & "|*.csv|" & Form1.tr.GetTrans(155) & "|*.*"
 
         cmb_duplicates.Items.Clear()
-        cmb_duplicates.Items.Add(CStr(CType(Form1.tr.GetTrans(160), Char())))
-        cmb_duplicates.Items.Add(CStr(CType(Form1.tr.GetTrans(161), Char())))
-        cmb_duplicates.Items.Add(CStr(CType(Form1.tr.GetTrans(162), Char())))
+        cmb_duplicates.Items.Add(Form1.tr.GetTrans(160))
+        cmb_duplicates.Items.Add(Form1.tr.GetTrans(161))
+        cmb_duplicates.Items.Add(Form1.tr.GetTrans(162))
         ' Index 0 is the asking choice in the duplicate handling of the import.
         cmb_duplicates.SelectedIndex = 0
         filebox.Text = ""
@@ -378,7 +378,7 @@ Public Class csvImport
             filename = filebox.Text
             ' A Char keeps only the first character of the combo text. The two named entries are
             ' replaced on the next lines.
-            sep = CStr(cmb_trenner.Text)
+            sep = cmb_trenner.Text
             If cmb_trenner.Text = "<TAB>" Then sep = vbTab
             If cmb_trenner.Text = "<SPC>" Then sep = " "
             eolstr = vbCrLf
@@ -605,7 +605,7 @@ Public Class csvImport
                         End If
 
                         'Wenn nicht bei jedem Quellfeld automatisch 
-                        If Not CStr(begrenzer) = Form1.tr.GetTrans(73) Then
+                        If Not begrenzer = Form1.tr.GetTrans(73) Then
                             firma1 = DeleteDelimiter(firma1, begrenzer)
                             firma2 = DeleteDelimiter(firma2, begrenzer)
                             ort = DeleteDelimiter(ort, begrenzer)
@@ -630,7 +630,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Firma1:" & firma1 & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Firma1:" & firma1 & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             ' Yes leaves the read loop at once. Records stored before this point
                             ' stay in the database.
                             If result = MsgBoxResult.Yes Then
@@ -645,7 +645,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Firma2:" & firma2 & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Firma2:" & firma2 & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -658,7 +658,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Ort:" & ort & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Ort:" & ort & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -671,7 +671,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Plz:" & plz & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Plz:" & plz & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -684,7 +684,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Land:" & land & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Land:" & land & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -697,7 +697,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Straße:" & strasse & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Straße:" & strasse & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -710,7 +710,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Hnr:" & hnr & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Hnr:" & hnr & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -723,7 +723,7 @@ Public Class csvImport
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
                             result = MsgBoxResult.Ignore
-                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (PosDesc:" & posdesc & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", CType(MsgBoxStyle.YesNo, MsgBoxStyle), "Fehler")
+                            result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (PosDesc:" & posdesc & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
                             End If
@@ -749,7 +749,7 @@ Public Class csvImport
                                         Form1.tr.GetTrans(45) & ": " & ort & vbNewLine & _
                                         Form1.tr.GetTrans(46) & ": " & land & vbNewLine & _
                                         Form1.tr.GetTrans(48) & ": " & posdesc & vbNewLine & vbNewLine & _
-                                        Form1.tr.GetTrans(158), CType(MsgBoxStyle.YesNo, MsgBoxStyle), Form1.programName)
+                                        Form1.tr.GetTrans(158), MsgBoxStyle.YesNo, Form1.programName)
                                 Case 1 'Ignore - Duplikate aufnehmen
                                     updateno = MsgBoxResult.Yes
                                 Case 2 'Abbrechen - VBCancel

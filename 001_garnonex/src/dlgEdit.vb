@@ -81,7 +81,7 @@ Public Class dlgEdit
 
                         Me.countFound = parts.Length - 1
 
-                        If subParts.Length.ToString > 8 Then
+                        If subParts.Length > 8 Then
                             ' Field order per record is
                             ' x_merc|y_merc|x_dec|y_dec|land|ort|plz|strasse|hausnummer.
                             Me.myadr(i).x_merc = CInt(subParts(0))

@@ -337,14 +337,14 @@ Module localDB
                     Form1.setStatusbar(percentagevalue)
                     Dim datenrow As DataRow = mytable.NewRow()
                     datenrow("ID") = CInt(myreader("daten_id").ToString)
-                    datenrow(Form1.tr.GetTrans(43)) = CStr(myreader("Firma1").ToString)
-                    datenrow(Form1.tr.GetTrans(43) + "2") = CStr(myreader("firma2").ToString)
-                    datenrow(Form1.tr.GetTrans(47)) = CStr(myreader("strasse").ToString)
-                    datenrow(Form1.tr.GetTrans(62)) = CStr(myreader("hausnummer").ToString)
-                    datenrow(Form1.tr.GetTrans(44)) = CStr(myreader("plz").ToString)
-                    datenrow(Form1.tr.GetTrans(45)) = CStr(myreader("ort").ToString)
-                    datenrow(Form1.tr.GetTrans(46)) = CStr(myreader("land").ToString)
-                    datenrow(Form1.tr.GetTrans(48)) = CStr(myreader("posdesc").ToString)
+                    datenrow(Form1.tr.GetTrans(43)) = myreader("Firma1").ToString
+                    datenrow(Form1.tr.GetTrans(43) + "2") = myreader("firma2").ToString
+                    datenrow(Form1.tr.GetTrans(47)) = myreader("strasse").ToString
+                    datenrow(Form1.tr.GetTrans(62)) = myreader("hausnummer").ToString
+                    datenrow(Form1.tr.GetTrans(44)) = myreader("plz").ToString
+                    datenrow(Form1.tr.GetTrans(45)) = myreader("ort").ToString
+                    datenrow(Form1.tr.GetTrans(46)) = myreader("land").ToString
+                    datenrow(Form1.tr.GetTrans(48)) = myreader("posdesc").ToString
                     ' Only the text "1" counts as shown; 0, NULL or any other value gives False.
                     If myreader("showonmap").ToString = "1" Then
                         datenrow(Form1.tr.GetTrans(63)) = True
@@ -451,13 +451,13 @@ Module localDB
             'Datensätze verarbeiten - Anzahl der zu lesenden ($myrows) 
             Do While myreader.Read
                 myadress.result = 0
-                myadress.firma = CStr(myreader("Firma1").ToString)
-                myadress.firma2 = CStr(myreader("Firma2").ToString)
-                myadress.strasse = CStr(myreader("strasse").ToString)
-                myadress.hausnummer = CStr(myreader("hausnummer").ToString)
-                myadress.plz = CStr(myreader("plz").ToString)
-                myadress.ort = CStr(myreader("ort").ToString)
-                myadress.land = CStr(myreader("land").ToString)
+                myadress.firma = myreader("Firma1").ToString
+                myadress.firma2 = myreader("Firma2").ToString
+                myadress.strasse = myreader("strasse").ToString
+                myadress.hausnummer = myreader("hausnummer").ToString
+                myadress.plz = myreader("plz").ToString
+                myadress.ort = myreader("ort").ToString
+                myadress.land = myreader("land").ToString
                 If myreader("xpos").ToString = "" Then
                     myadress.x_dec = 0
                 Else
@@ -480,7 +480,7 @@ Module localDB
                 Else
                     myadress.y_merc = Double.Parse(myreader("yposm").ToString)
                 End If
-                myadress.posdesc = CStr(myreader("posdesc").ToString)
+                myadress.posdesc = myreader("posdesc").ToString
                 ' Only "1" maps to 1; NULL and every other value become 0.
                 If myreader("showonmap").ToString = "1" Then
                     myadress.showonmap = 1

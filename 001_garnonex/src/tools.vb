@@ -46,7 +46,7 @@ Module tools
             Dim strUploadUrl As String = "https://map.selvenia.de/rti/set_geocode_address.asp" & strUploadData
             Dim uploader As New System.Net.WebClient
             uploader.Encoding = System.Text.Encoding.Default
-            uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
+            uploader.Proxy = Net.GlobalProxySelection.GetEmptyWebProxy()
             Application.DoEvents()
             Try
                 Dim response As String = ""
@@ -72,7 +72,7 @@ Module tools
 
         Dim strUploadUrl As String = "https://map.selvenia.de/rti/set_geocode_address_delete.asp" & strUploadData
         Dim uploader As New System.Net.WebClient
-        uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
+        uploader.Proxy = Net.GlobalProxySelection.GetEmptyWebProxy()
         Application.DoEvents()
         Try
             Dim response As String = ""
@@ -110,7 +110,7 @@ Module tools
             Dim strUploadUrl As String = "https://map.selvenia.de/rti/get_geocode.asp" & strUploadData
             Dim uploader As New System.Net.WebClient
             uploader.Encoding = System.Text.Encoding.Default
-            uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
+            uploader.Proxy = Net.GlobalProxySelection.GetEmptyWebProxy()
             Application.DoEvents()
             Try
                 Dim response As String = ""
@@ -176,7 +176,7 @@ Module tools
             If rawarray1.Length = 3 Then
                 result.result = Form1.resultcode.ok
                 rawarray2 = Split(rawarray1(1), "|")
-                If rawarray2.Length.ToString < 9 Then
+                If rawarray2.Length < 9 Then
                     WriteDebug("tools: splitresponse: - rawarray2 short:" & rawarray2.Length.ToString)
                 Else
                     result.x_merc = rawarray2(0)
@@ -308,7 +308,7 @@ Module tools
             Dim strUploadUrl As String = "https://map.selvenia.de/rti/check_firm_import_keys.asp" & strUploadData
             Dim response As String = ""
             Dim uploader As New System.Net.WebClient
-            uploader.Proxy() = Net.GlobalProxySelection.GetEmptyWebProxy()
+            uploader.Proxy = Net.GlobalProxySelection.GetEmptyWebProxy()
             response = (New System.Text.UTF8Encoding()).GetString(uploader.DownloadData(strUploadUrl))
             WriteDebug("tools: CheckRTIKeys: " & response)
 
