@@ -137,7 +137,6 @@ L0:
                     e.Cancel = True
                 Case Else
                     e.Cancel = False
-                    Dim rowid As String = grid.Rows(row).Cells(0).FormattedValue.ToString
                     grid.Rows(row).DefaultCellStyle.BackColor = Color.LightBlue
                     ' Works around Mono's DataGridView, which commits the typed value while it still
                     ' moves to the next cell: a sorted view moves the row first, and the value lands
@@ -635,7 +634,6 @@ L0:
         If Me.grid.SelectedCells.Count > 0 Then
             Dim row As Integer = Me.grid.SelectedCells.Item(0).RowIndex
             Dim rowid As String = Me.grid.Rows(row).Cells(0).FormattedValue.ToString
-            Dim rowfirma As String = Me.grid.Rows(row).Cells(1).FormattedValue.ToString
             Dim rowstatus As String = Me.grid.Rows(row).Cells(14).FormattedValue.ToString
             If rowstatus = tr.GetTrans(109) Then
                 dlgEdit.thisid = CInt(rowid)
@@ -743,9 +741,7 @@ L0:
         End If
     End Sub
     Private Sub UpdateCheck()
-        Dim UpdateAvailable As Boolean = False
-        UpdateAvailable = Me.UpdateAvailable
-        If UpdateAvailable Then
+        If UpdateAvailable() Then
             WriteDebug("Neue Updates verfügbar")
             Dim newupdate As New NewUpdate(version, Me.versionWeb)
             newupdate.ShowDialog()
@@ -774,8 +770,7 @@ L0:
 
             ' An empty proxy makes the request go straight out, ignoring the system proxy
             ' settings.
-            Dim myWebProxy As Net.IWebProxy = Net.GlobalProxySelection.GetEmptyWebProxy()
-            wClient.Proxy = myWebProxy
+            wClient.Proxy = Net.GlobalProxySelection.GetEmptyWebProxy()
 
             strResult = New System.Text.UTF8Encoding().GetString(wClient.DownloadData(strUrl))
             ''<variables>
@@ -846,8 +841,7 @@ L0:
     ''' </summary>
     Private Function GetLanguage() As String
         If fileoperations.existfile(Application.StartupPath & "\language.cfg") Then
-            Dim lang As String = fileoperations.GetLanguage
-            Return lang
+            Return fileoperations.GetLanguage
         Else
             fileoperations.SetLanguage("DE")
             Return "DE"

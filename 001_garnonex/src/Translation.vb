@@ -548,11 +548,7 @@ Public Class Translation
     ''' </summary>
     Public Function GetTrans(ByVal nr As Integer) As String
 
-        Dim lang As String
-
-        lang = tr(nr, langNr)
-
-        Return lang
+        Return tr(nr, langNr)
 
     End Function
 

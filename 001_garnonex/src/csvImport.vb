@@ -629,7 +629,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(firma1)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Firma1:" & firma1 & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             ' Yes leaves the read loop at once. Records stored before this point
                             ' stay in the database.
@@ -644,7 +643,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(firma2)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Firma2:" & firma2 & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
@@ -657,7 +655,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(ort)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Ort:" & ort & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
@@ -670,7 +667,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(plz)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Plz:" & plz & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
@@ -683,7 +679,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(land)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Land:" & land & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
@@ -696,7 +691,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(strasse)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Straße:" & strasse & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
@@ -709,7 +703,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(hnr)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (Hnr:" & hnr & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do
@@ -722,7 +715,6 @@ Public Class csvImport
                         strOutput = containsCriticalCharacters(posdesc)
                         If Not strOutput = "" Then
                             Dim result As MsgBoxResult
-                            result = MsgBoxResult.Ignore
                             result = MsgBox("Folgende kritische Zeichenfolge wurde erkannt: " & strOutput & vbNewLine & "Der Datensatz (PosDesc:" & posdesc & ") kann nicht übernommen!" & vbNewLine & "Wollen Sie den kompletten Importvorgang abbrechen?", MsgBoxStyle.YesNo, "Fehler")
                             If result = MsgBoxResult.Yes Then
                                 Exit Do

@@ -29,7 +29,6 @@ Module fileoperations
 
     Public Sub writesettings()
         Try
-            Dim path As String = Application.StartupPath
             ' The StreamWriter replaces the whole file. It holds one line, "gridcols=" followed by
             ' 21 comma-separated values.
             Dim sw As New System.IO.StreamWriter(Application.StartupPath & "\grid.cfg")
@@ -42,7 +41,6 @@ Module fileoperations
 
     Public Sub writekey(ByVal key_company As String, ByVal key_import As String)
         Try
-            Dim path As String = Application.StartupPath
             ' Both keys are stored as plain text, one "name=value" line each.
             Dim sw As New System.IO.StreamWriter(Application.StartupPath & "\key.cfg")
             sw.WriteLine("key_company=" & key_company)
@@ -55,7 +53,6 @@ Module fileoperations
 
     Public Sub writelastdb(ByVal db As String)
         Try
-            Dim path As String = Application.StartupPath
             Dim sw As New System.IO.StreamWriter(Application.StartupPath & "\db.cfg")
             sw.WriteLine("db=" & db)
             sw.Close()
@@ -129,9 +126,7 @@ Module fileoperations
     End Function
 
     Public Function readsettings() As Boolean
-        Dim noofcols As Integer = 3
         Dim path As String = Application.StartupPath
-        Dim count As Integer = 0
         Dim fileinfo As New FileInfo(path & "\grid.cfg")
         If fileinfo.Exists Then
             Using tdbfile As System.IO.StreamReader = File.OpenText(path & "\grid.cfg")

@@ -439,11 +439,7 @@ Module localDB
         connectcmddb()
         writeDebug("localDB: readrowDB(" & myid.ToString & ")")
         dboperation = "select * from daten where daten_id=" & myid.ToString
-        Dim myrows As Integer
-        Dim mycount As Integer
         myadress.result = 0
-        myrows = 0
-        mycount = 0
         Dim mycmd As New System.Data.OleDb.OleDbCommand(dboperation, Form1.DBCMD)
         mycmd.CommandTimeout = 20
         Dim myreader As System.Data.OleDb.OleDbDataReader = mycmd.ExecuteReader(CommandBehavior.SingleResult)
@@ -543,7 +539,6 @@ Module localDB
     End Function
     Public Sub store_import(ByVal daten_id As Integer)
         Dim tmpsql As String
-        tmpsql = ""
         tmpsql = "update daten set is_online = 1 where daten_id = " & daten_id.ToString
         sendsql(tmpsql)
     End Sub
@@ -957,8 +952,6 @@ Module localDB
     ''' O''Neil. Other characters pass unchanged.
     ''' </summary>
     Private Function escape_string(ByVal instring As String) As String
-        Dim myreturn As String = instring
-        myreturn = Replace(myreturn, "'", "''")
-        Return myreturn
+        Return Replace(instring, "'", "''")
     End Function
 End Module

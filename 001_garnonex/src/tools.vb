@@ -335,7 +335,6 @@ Module tools
         If textDelimiter = Form1.tr.GetTrans(73) Then
             'wenn kein Anführungszeichen
             Dim workarray() As String = line.Split(CChar(fieldSeperator))
-            ReDim result(workarray.Length)
             result = workarray
         Else
             Dim QuoteCount As Boolean = False
@@ -345,7 +344,7 @@ Module tools
             Dim tLine As String = ""
             Dim i As Integer = 0
             Dim m As Integer = 0
-            Dim charArray(line.Length) As Char
+            Dim charArray() As Char
             ' The end of the line closes the last field as a separator would.
             If line.Length > 0 Then line = line & fieldSeperator
             charArray = line.ToCharArray
