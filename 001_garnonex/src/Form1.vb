@@ -585,13 +585,13 @@ L0:
                         ' Results 1 to 4 have their own counters and anything else counts as an
                         ' error. The summary box below shows the first four counters.
                         Select Case code_result
-                            Case 1
+                            Case isgeocoded.queried_exact
                                 r_exact += 1
-                            Case 2
+                            Case isgeocoded.queried_unexact
                                 r_unexact += 1
-                            Case 3
+                            Case isgeocoded.queried_multipleresult
                                 r_multiple += 1
-                            Case 4
+                            Case isgeocoded.queried_notfound
                                 r_notfound += 1
                             Case Else
                                 r_error += 1

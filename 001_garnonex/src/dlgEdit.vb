@@ -22,7 +22,7 @@ Public Class dlgEdit
             Dim ix As Integer = stripidfromcombobox(ComboBox1)
             WriteDebug("Speichere Datensatz (" & ix.ToString & ")")
 
-            store_geodata(Me.thisid, myadr(ix).x_dec, myadr(ix).y_dec, myadr(ix).x_merc, myadr(ix).y_merc, 1, 1)
+            store_geodata(Me.thisid, myadr(ix).x_dec, myadr(ix).y_dec, myadr(ix).x_merc, myadr(ix).y_merc, 1, Form1.isgeocoded.queried_exact)
 
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             ' Closes only after storing; on an exception the dialog stays open and shows the

@@ -354,15 +354,15 @@ Module localDB
                     ' NULL, empty and 0 are all shown as blank. 3 is the value
                     ' store_geodata_multiple writes. A value outside 0 to 4 leaves the cell unset.
                     If myreader("is_geocoded").ToString.Length > 0 Then
-                        If CDbl(myreader("is_geocoded").ToString) = 0 Then
+                        If CDbl(myreader("is_geocoded").ToString) = Form1.isgeocoded.not_done Then
                             datenrow(Form1.tr.GetTrans(64)) = ""
-                        ElseIf CDbl(myreader("is_geocoded").ToString) = 1 Then
+                        ElseIf CDbl(myreader("is_geocoded").ToString) = Form1.isgeocoded.queried_exact Then
                             datenrow(Form1.tr.GetTrans(64)) = Form1.tr.GetTrans(65)
-                        ElseIf CDbl(myreader("is_geocoded").ToString) = 2 Then
+                        ElseIf CDbl(myreader("is_geocoded").ToString) = Form1.isgeocoded.queried_unexact Then
                             datenrow(Form1.tr.GetTrans(64)) = Form1.tr.GetTrans(66)
-                        ElseIf CDbl(myreader("is_geocoded").ToString) = 3 Then
+                        ElseIf CDbl(myreader("is_geocoded").ToString) = Form1.isgeocoded.queried_multipleresult Then
                             datenrow(Form1.tr.GetTrans(64)) = Form1.tr.GetTrans(49)
-                        ElseIf CDbl(myreader("is_geocoded").ToString) = 4 Then
+                        ElseIf CDbl(myreader("is_geocoded").ToString) = Form1.isgeocoded.queried_notfound Then
                             datenrow(Form1.tr.GetTrans(64)) = Form1.tr.GetTrans(67)
                         End If
                     Else
@@ -439,14 +439,14 @@ Module localDB
         connectcmddb()
         writeDebug("localDB: readrowDB(" & myid.ToString & ")")
         dboperation = "select * from daten where daten_id=" & myid.ToString
-        myadress.result = 0
+        myadress.result = Form1.resultcode.ok
         Dim mycmd As New System.Data.OleDb.OleDbCommand(dboperation, Form1.DBCMD)
         mycmd.CommandTimeout = 20
         Dim myreader As System.Data.OleDb.OleDbDataReader = mycmd.ExecuteReader(CommandBehavior.SingleResult)
         If myreader.HasRows = True Then
             'Datensätze verarbeiten - Anzahl der zu lesenden ($myrows) 
             Do While myreader.Read
-                myadress.result = 0
+                myadress.result = Form1.resultcode.ok
                 myadress.firma = myreader("Firma1").ToString
                 myadress.firma2 = myreader("Firma2").ToString
                 myadress.strasse = myreader("strasse").ToString
@@ -486,7 +486,7 @@ Module localDB
                 Application.DoEvents()
             Loop
         Else
-            myadress.result = 1
+            myadress.result = Form1.resultcode.error
         End If
         myreader.Close()
         myreader = Nothing

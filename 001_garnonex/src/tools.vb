@@ -167,7 +167,7 @@ Module tools
 
     Private Function splitresponse(ByVal response As String) As Form1.g_address
         Dim result As New Form1.g_address
-        result.result = 1
+        result.result = Form1.resultcode.error
 
         Try
             response = Microsoft.VisualBasic.Right(response, Len(response) - 1)
@@ -190,7 +190,7 @@ Module tools
                     result.hausnummer = rawarray2(8)
                 End If
             Else
-                result.result = 1
+                result.result = Form1.resultcode.error
                 WriteDebug("tools: splitresponse: - Fehler: Resultat 1")
             End If
         Catch ex As Exception
