@@ -5,7 +5,7 @@
 # certificate for these hosts, which this machine trusts (update-ca-certificates, synced into
 # Mono's store) and which the stand-in's HttpListener serves on port 443 (httpcfg).
 cd "$(dirname "$0")/../.."
-hosts=$(grep -ohE 'https?://[^/"]+/(geocoder/version\.asp|rti/|gprs/)' 001_garnonex/src/*.vb 002_garnonexupdatercsharp05/src/*.cs |
+hosts=$(grep -ohE 'https?://[^/"]+/(geocoder/version\.asp|rti/|gprs/)' garnonex/*.vb garnonex_updater_csharp05/*.cs |
   sed -E 's#https?://([^/]+)/.*#\1#' | sort -u)
 for host in $hosts; do
   grep -qE "^127\.0\.0\.1[[:space:]]+$host\$" /etc/hosts || echo "127.0.0.1 $host" >> /etc/hosts
