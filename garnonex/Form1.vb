@@ -718,12 +718,12 @@ L0:
     Private Sub btn_ImportDisplayed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ImportDisplayed.Click
         ' Counts the records under the current filter that are already online, so the user can
         ' confirm before they are sent again.
-        Dim onlinedeleted As Integer = localDB.GetCountOnline(Me.lastwheresql)
-        Dim isabort As MsgBoxResult = MsgBoxResult.Yes
-        If onlinedeleted > 0 Then
-            isabort = MsgBox(onlinedeleted.ToString + tr.GetTrans(152), MsgBoxStyle.YesNo, Form1.programName)
+        Dim onlinecount As Integer = localDB.GetCountOnline(Me.lastwheresql)
+        Dim sendagain As MsgBoxResult = MsgBoxResult.Yes
+        If onlinecount > 0 Then
+            sendagain = MsgBox(onlinecount.ToString + tr.GetTrans(152), MsgBoxStyle.YesNo, Form1.programName)
         End If
-        If isabort = MsgBoxResult.Yes Then
+        If sendagain = MsgBoxResult.Yes Then
             Me.DisableControls()
             walkgrid(walkmode.transfer)
             Me.EnableControls()

@@ -722,17 +722,17 @@ Public Class csvImport
                             rejected = True
                         End If
 
-                        Dim updateno As MsgBoxResult
+                        Dim storerecord As MsgBoxResult
 
-                        updateno = MsgBoxResult.Yes
+                        storerecord = MsgBoxResult.Yes
                         'Check if record is already present
                         If rejected Then
-                            updateno = MsgBoxResult.No
+                            storerecord = MsgBoxResult.No
                         ElseIf localDB.CheckDouble(firma1, firma2, strasse, hnr, plz, ort, land, posdesc) Then
                             Select Case cmb_duplicates.SelectedIndex
                                 Case 0
                                     'ask
-                                    updateno = MsgBox(Form1.tr.GetTrans(157) & vbNewLine & vbNewLine & _
+                                    storerecord = MsgBox(Form1.tr.GetTrans(157) & vbNewLine & vbNewLine & _
                                         Form1.tr.GetTrans(43) & "1: " & firma1 & vbNewLine & _
                                         Form1.tr.GetTrans(43) & "2: " & firma2 & vbNewLine & _
                                         Form1.tr.GetTrans(47) & ": " & strasse & vbNewLine & _
@@ -743,12 +743,12 @@ Public Class csvImport
                                         Form1.tr.GetTrans(48) & ": " & posdesc & vbNewLine & vbNewLine & _
                                         Form1.tr.GetTrans(158), MsgBoxStyle.YesNo, Form1.programName)
                                 Case 1 'Ignore - Duplikate aufnehmen
-                                    updateno = MsgBoxResult.Yes
+                                    storerecord = MsgBoxResult.Yes
                                 Case 2 'Abbrechen - VBCancel
-                                    updateno = MsgBoxResult.No
+                                    storerecord = MsgBoxResult.No
                             End Select
                         End If
-                        If updateno = MsgBoxResult.Yes Then
+                        If storerecord = MsgBoxResult.Yes Then
                             localDB.store_daten(0, firma1, firma2, plz, ort, strasse, hnr, land, 0, posdesc)
                             ' accountcounter counts stored records. Skipped duplicates are not
                             ' counted.

@@ -65,11 +65,11 @@ Module fileoperations
         Dim path As String = Application.StartupPath
         Dim fileinfo As New FileInfo(path & "\db.cfg")
         If fileinfo.Exists Then
-            Dim tdbfile As System.IO.StreamReader = File.OpenText(path & "\db.cfg")
+            Dim cfgfile As System.IO.StreamReader = File.OpenText(path & "\db.cfg")
             Dim line As String
 
-            Do While Not tdbfile.EndOfStream
-                line = tdbfile.ReadLine
+            Do While Not cfgfile.EndOfStream
+                line = cfgfile.ReadLine
                 If Len(line) > 0 Then
 
                     If Microsoft.VisualBasic.Left(line, "db=".Length) = "db=" Then
@@ -80,7 +80,7 @@ Module fileoperations
 
                 End If
             Loop
-            tdbfile.Close()
+            cfgfile.Close()
             Application.DoEvents()
 
         End If
@@ -97,11 +97,11 @@ Module fileoperations
         Dim path As String = Application.StartupPath
         Dim fileinfo As New FileInfo(path & "\key.cfg")
         If fileinfo.Exists Then
-            Dim tdbfile As System.IO.StreamReader = File.OpenText(path & "\key.cfg")
+            Dim cfgfile As System.IO.StreamReader = File.OpenText(path & "\key.cfg")
             Dim line As String
 
-            Do While Not tdbfile.EndOfStream
-                line = tdbfile.ReadLine
+            Do While Not cfgfile.EndOfStream
+                line = cfgfile.ReadLine
                 If Len(line) > 0 Then
                     If Microsoft.VisualBasic.Left(line, "key_company=".Length) = "key_company=" Then
                         Form1.rtikey = stripvalue(line)
@@ -111,7 +111,7 @@ Module fileoperations
                     End If
                 End If
             Loop
-            tdbfile.Close()
+            cfgfile.Close()
             Application.DoEvents()
         End If
         Application.DoEvents()
@@ -129,11 +129,11 @@ Module fileoperations
         Dim path As String = Application.StartupPath
         Dim fileinfo As New FileInfo(path & "\grid.cfg")
         If fileinfo.Exists Then
-            Using tdbfile As System.IO.StreamReader = File.OpenText(path & "\grid.cfg")
+            Using cfgfile As System.IO.StreamReader = File.OpenText(path & "\grid.cfg")
             Dim line As String
 
-            Do While Not tdbfile.EndOfStream
-                line = tdbfile.ReadLine
+            Do While Not cfgfile.EndOfStream
+                line = cfgfile.ReadLine
 
                 If Len(line) > 0 Then
 
