@@ -74,7 +74,7 @@ Public Class csvImport
             While Not readob.EndOfStream And Not eol
                 tmpchar = ChrW(readob.Read())
                 charcounter += 1
-                If CStr(tmpchar) = cmb_begrenzer.Text Then
+                If tmpchar = cmb_begrenzer.Text Then
                     ' With the GetTrans(73) entry selected, quote tracking stays off and every
                     ' line end closes the line.
                     If cmb_begrenzer.Text = Form1.tr.GetTrans(73) Then
@@ -440,7 +440,7 @@ Public Class csvImport
                         Try
                             tmpchar = ChrW(readob.Read())
                             charcounter += 1
-                            If CStr(tmpchar) = cmb_begrenzer.Text Then
+                            If tmpchar = cmb_begrenzer.Text Then
                                 If cmb_begrenzer.Text = Form1.tr.GetTrans(73) Then
                                     txtdelimiter = False
                                 Else

@@ -334,13 +334,10 @@ Module tools
 
         If textDelimiter = Form1.tr.GetTrans(73) Then
             'wenn kein Anführungszeichen
-            Dim workarray() As String = line.Split(CChar(fieldSeperator))
-            result = workarray
+            result = line.Split(CChar(fieldSeperator))
         Else
-            Dim QuoteCount As Boolean = False
-            Dim Quote2Count As Boolean = False
-            Dim insideField As Boolean = False
-            Dim isInside As Boolean = False
+            Dim QuoteSeen As Boolean = False
+            Dim Quote2Seen As Boolean = False
             Dim tLine As String = ""
             Dim i As Integer = 0
             Dim m As Integer = 0
@@ -350,25 +347,25 @@ Module tools
             charArray = line.ToCharArray
 
             While i < charArray.Length
-                If CStr(charArray(i)) = textDelimiter Then
-                    If Not QuoteCount Then
-                        QuoteCount = True
+                If charArray(i) = textDelimiter Then
+                    If Not QuoteSeen Then
+                        QuoteSeen = True
 
                     Else
-                        Quote2Count = True
+                        Quote2Seen = True
 
                     End If
                 End If
-                tLine = tLine & CStr(charArray(i))
-                If tLine.Length > 0 And QuoteCount And Quote2Count And CStr(charArray(i)) = fieldSeperator Then
+                tLine = tLine & charArray(i)
+                If tLine.Length > 0 And QuoteSeen And Quote2Seen And charArray(i) = fieldSeperator Then
                     'wenn Zeichen vor und nach der Zelle
                     resultarray(m) = tLine.Substring(0, tLine.Length - 1)
                     tLine = ""
                     m = m + 1
-                    QuoteCount = False
-                    Quote2Count = False
+                    QuoteSeen = False
+                    Quote2Seen = False
 
-                ElseIf tLine.Length > 0 And QuoteCount = False And Quote2Count = False And CStr(charArray(i)) = fieldSeperator Then
+                ElseIf tLine.Length > 0 And QuoteSeen = False And Quote2Seen = False And charArray(i) = fieldSeperator Then
                     resultarray(m) = tLine.Substring(0, tLine.Length - 1)
                     tLine = ""
                     m = m + 1
