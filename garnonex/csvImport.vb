@@ -409,13 +409,6 @@ Public Class csvImport
 
             End If
 
-            ' Only stored records are counted, so the count starts at 0 with or without a header row.
-            If chk_firstrowishead.Checked = True Then
-                accountcounter = 0
-            Else
-                accountcounter = 0
-            End If
-
             'firma1, firma2, ort, plz,land, straße, hnr, posdesc
 
             If existfile(filename) Then
@@ -755,11 +748,7 @@ Public Class csvImport
                             accountcounter += 1
                         End If
                     End If
-                    If accountcounter = -1 Then
-                        ToolStripStatusLabel1.Text = Form1.tr.GetTrans(100) & (accountcounter - 1).ToString & Form1.tr.GetTrans(105)
-                    Else
-                        ToolStripStatusLabel1.Text = Form1.tr.GetTrans(100) & (accountcounter).ToString & Form1.tr.GetTrans(105)
-                    End If
+                    ToolStripStatusLabel1.Text = Form1.tr.GetTrans(100) & (accountcounter).ToString & Form1.tr.GetTrans(105)
                     'feed the OS
                     System.Windows.Forms.Application.DoEvents()
 
